@@ -1,0 +1,49 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ViewMenu1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuViewIcon1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuList1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDetails1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuThum1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTiles1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmuRemoteList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MnuDownload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRemDel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRemRefresh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRemRen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StLbl1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cmuList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuRemoveSel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRemoveAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPause As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResume As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCreateNew As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tmrNoOp As System.Timers.Timer
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents expLV As ExplorerControls.ExpList
+    Friend WithEvents ExpListColumn1 As ExplorerControls.ExpListColumn
+    Friend WithEvents ExpListColumn2 As ExplorerControls.ExpListColumn
+    Friend WithEvents ExpListColumn3 As ExplorerControls.ExpListColumn
+    Friend WithEvents ExpListColumn4 As ExplorerControls.ExpListColumn
+    Friend WithEvents ExpListColumn5 As ExplorerControls.ExpListColumn
+    Friend WithEvents ExpListColumn6 As ExplorerControls.ExpListColumn
+    Friend WithEvents expCB As ExplorerControls.ExpCombo
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents btnView3 As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents btnUpOne As System.Windows.Forms.Button
+    Friend WithEvents btnFoward As System.Windows.Forms.Button
+    Friend WithEvents btnBack As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvRemote As System.Windows.Forms.ListView
+    Private WithEvents columnHeader5 As System.Windows.Forms.ColumnHeader
+    Private WithEvents columnHeader6 As System.Windows.Forms.ColumnHeader
+    Private WithEvents columnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+End Class
