@@ -187,10 +187,10 @@ namespace myFtp
 		// на FTP сервер. 
 		public void SendTransferType()
 		{
-			// Only the BINARY transfer type sends TYPE I. Any other value sends TYPE A, and the
-			// server must answer 200 (command okay).
+			// Only the ASCII transfer type sends TYPE A. Any other value is moved as binary by Put
+			// and Get, so it sends TYPE I, and the server must answer 200 (command okay).
 			string sc = ASCII_CHAR;
-			if (TransferType.Equals(FTPTransferType.BINARY))
+			if (!TransferType.Equals(FTPTransferType.ASCII))
 				sc = BINARY_CHAR;
 			string cmdString= control.SendCommand("TYPE "+sc);
 			lastValidReply  = control.ValidateReply(cmdString, "200");              
@@ -325,9 +325,10 @@ namespace myFtp
                         PutBinary(localPath, remotePath, size, false);
                     }
                 }
-                // Runs for every branch and reads one more reply from the control connection after
-                // the upload code returns.
-                ValidateTransfer();
+                // Reads the server's end-of-transfer reply of a single file. A folder upload sent
+                // its files through other sessions, so no reply is left to read here.
+                if (TransferType == FTPTransferType.ASCII || !dirFlag)
+                    ValidateTransfer();
                             
         }
         
@@ -507,10 +508,14 @@ namespace myFtp
 			// Each line is sent with CRLF whatever the local line ending was, and the last line
 			// gets one even if the file lacked it. Example: the 3-byte file "a", LF, "b" goes out
 			// as 6 bytes: "a", CRLF, "b", CRLF.
+			long bytecount = 0;
 			while((line = sr.ReadLine())!=null){
 				dataWriter.Write(line, 0,line.Length);
 				dataWriter.Write("\r\n", 0, "\r\n".Length);
+				bytecount += line.Length + 2;
+				this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
 			}
+			this.delegateUpdateStatus(this, bytecount, FTPStatus.COMPLETE);
 			
 			//Закрыть потоки
 			sr.Close();
@@ -623,9 +628,10 @@ namespace myFtp
                     }
 
                 }
-                // Reads one more reply from the control connection after the download code
-                // returns, on every branch.
-                ValidateTransfer();            
+                // Reads the end-of-transfer reply of a single file. The folder download's listings
+                // already read theirs.
+                if (TransferType == FTPTransferType.ASCII || !dirFlag)
+                    ValidateTransfer();            
         }
 
         
@@ -841,6 +847,7 @@ namespace myFtp
 			StreamReader read  = new StreamReader(GetDataStream());
             IOException ioex = null;
 			string line		   = null;
+            long bytecount = 0;
             try
             {
                 while ((line = read.ReadLine()) != null)
@@ -849,7 +856,10 @@ namespace myFtp
                     // Each line ends with the local Environment.NewLine, so CRLF from the server
                     // becomes the platform line ending, and a final line without one gets one.
                     lstream.WriteLine();
+                    bytecount += line.Length + 2;
+                    this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
                 }
+                this.delegateUpdateStatus(this, bytecount, FTPStatus.COMPLETE);
             }
             catch (IOException e)
             {

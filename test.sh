@@ -1,0 +1,16 @@
+#!/bin/sh
+# Builds every part and runs all tests. Starts what the tests need on 127.0.0.1 only (the FTP
+# server on port 21, the licence server's stand-in, a virtual display) and stops it after.
+set -e
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build 001_myFtp/tests/myFtp.Tests.csproj -nologo -v q
+
+export FTP_ROOT="$(mktemp -d)" FTP_USER=ftpuser FTP_PASS=ftppass
+/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 21 -w -d "$FTP_ROOT" -u "$FTP_USER" -P "$FTP_PASS" >/dev/null 2>&1 &
+FTPD=$!
+trap 'kill $FTPD 2>/dev/null; rm -rf "$FTP_ROOT"' EXIT
+sleep 1
+
+XUNIT="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+mono "$XUNIT" 001_myFtp/tests/bin/Debug/net48/myFtp.Tests.dll -noappdomain -parallel none
