@@ -102,13 +102,13 @@ Public Class FTPQueue
                 ' Listed as transferring before the transfer starts, so UpdateStatus and KillAll
                 ' can find it however early it reports.
                 transferringItems.Add(item)
-                If item.direction = myFtp.FTPDirection.Put Then
+                If item.direction = myFtp.FTPDirection.Up Then
                     ' The form's queue view is keyed by local path for Put items and by remote
                     ' path for Receive items.
                     form.RemoveQueuedItem(item.localPath)
                     item.PutRemoteFile()
                     Return
-                ElseIf item.direction = myFtp.FTPDirection.Receive Then
+                ElseIf item.direction = myFtp.FTPDirection.Down Then
                     form.RemoveQueuedItem(item.remotePath)
                     item.GetRemoteFile()
                     Return
@@ -130,48 +130,48 @@ Public Class FTPQueue
     ''' </summary>
     Public Sub UpdateStatus(ByVal item As myFtp.FTPItem, ByVal bytesTransferred As Long, ByVal status As myFtp.FTPStatus)
         Select Case status
-            Case myFtp.FTPStatus.Updating
+            Case myFtp.FTPStatus.TRANSFERRING
                 If item.direction = _
-                    myFtp.FTPDirection.Receive Then
+                    myFtp.FTPDirection.Down Then
                     ' Elapsed time runs from the item's startTime to now; an item started 30
                     ' seconds ago gives a TimeSpan of 00:00:30.
                     form.UpdateProgress(item.localPath, item.remotePath, bytesTransferred, item.size, Date.Now - item.startTime, item.currentstatus)
 
                 End If
                 If item.direction = _
-                    myFtp.FTPDirection.Put Then
+                    myFtp.FTPDirection.Up Then
                     form.UpdateProgress(item.localPath, item.remotePath, bytesTransferred, item.size, Date.Now - item.startTime, item.currentstatus)
 
                 End If
 
 
-            Case myFtp.FTPStatus.Done
+            Case myFtp.FTPStatus.COMPLETE
                 totalThreads -= 1
 
                 ' A finished download changes the local folder and a finished upload the remote
                 ' one, so only the matching list is flagged for CheckQueue to refresh.
                 transferringItems.Remove(item)
                 If item.direction = _
-                    myFtp.FTPDirection.Receive Then
-                    form.RemoveProgressBar(item.name, item.localPath, item.remotePath, "COMPLETE", myFtp.FTPDirection.Receive, item.shutstatus)
+                    myFtp.FTPDirection.Down Then
+                    form.RemoveProgressBar(item.name, item.localPath, item.remotePath, "COMPLETE", myFtp.FTPDirection.Down, item.shutstatus)
                     localNeedsRefresh = True
                 End If
                 If item.direction = _
-                    myFtp.FTPDirection.Put Then
-                    form.RemoveProgressBar(item.name, item.localPath, item.remotePath, "COMPLETE", myFtp.FTPDirection.Put, item.shutstatus)
+                    myFtp.FTPDirection.Up Then
+                    form.RemoveProgressBar(item.name, item.localPath, item.remotePath, "COMPLETE", myFtp.FTPDirection.Up, item.shutstatus)
                     remoteNeedsRefresh = True
                 End If
 
-            Case myFtp.FTPStatus.Failed
+            Case myFtp.FTPStatus.ERROR
                 ' Once Retries reaches 5, the failure is only reported to the form and the item is
                 ' not queued again.
                 If item.Retries >= 5 Then
                     If item.direction = _
-                    myFtp.FTPDirection.Receive Then
+                    myFtp.FTPDirection.Down Then
                         form.AddFailure(item.name, item.localPath, item.remotePath)
                     End If
                     If item.direction = _
-                    myFtp.FTPDirection.Put Then
+                    myFtp.FTPDirection.Up Then
                         form.AddFailure(item.name, item.localPath, item.remotePath)
                     End If
 
@@ -219,7 +219,7 @@ Public Class FTPQueue
                         d.KIll()
                         ' Every bar is removed as a Receive with an empty shut status, whatever
                         ' the item's direction.
-                        form.RemoveProgressBar(d.name, d.localPath, d.remotePath, "ABORT", myFtp.FTPDirection.Receive, "")
+                        form.RemoveProgressBar(d.name, d.localPath, d.remotePath, "ABORT", myFtp.FTPDirection.Down, "")
                     End If
                 Catch ex As ArgumentOutOfRangeException
                     Console.WriteLine("That item is gone already")

@@ -9,7 +9,6 @@ Imports System.Management
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Public Property View As ExplorerControls.ExpListView
 
 
     ''' <summary>
@@ -435,7 +434,7 @@ Partial Public Class Main
     Private Sub btnConnectionMgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         ' The wizard uses the same frmSiteAction signal as the new-site dialog.
-        Dim frmconwizard As New FrmConnectionWizard
+        Dim frmconwizard As New frmSite
         frmconwizard.ShowDialog()
         Me.Refresh()
         If frmSiteAction = "Connect" Then

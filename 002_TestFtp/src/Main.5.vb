@@ -42,7 +42,7 @@ Partial Public Class Main
                             ' Refreshes the side that received the file: the local list after a
                             ' download, the remote list after an upload.
                             idleMin = 0
-                            If Direction = myFtp.FTPDirection.Download Then
+                            If Direction = myFtp.FTPDirection.Down Then
                                 expLV.RefreshList()
                             Else
                                 UpdateRemoteList()
@@ -271,7 +271,7 @@ Partial Public Class Main
                     FTPItem.dirFlag = False
                     FTPItem.size = GetFileSize(Path)
                     FTPItem.date = System.IO.File.GetCreationTime(Path)
-                    FTPItem.direction = myFtp.FTPDirection.Upload
+                    FTPItem.direction = myFtp.FTPDirection.Up
                 Else
                     FTPItem.dirFlag = True
                 End If

@@ -241,10 +241,10 @@ Partial Public Class Main
 
                 ' Each listing line is parsed against its parent path. The "." and ".." entries
                 ' are skipped below so the recursion never climbs back up or loops on itself.
-                Dim i As TestFtp.Utilities.FTP.FTPfileInfo = New TestFtp.Utilities.FTP.FTPfileInfo(Item, Path)
+                Dim i As myFtp.FTPfileInfo = New myFtp.FTPfileInfo(Item, Path)
 
                 ' If this item is a file.
-                If i.FileType = TestFtp.Utilities.FTP.FTPfileInfo.DirectoryEntryTypes.File Then
+                If i.FileType = myFtp.FTPfileInfo.DirectoryEntryTypes.File Then
                     ' Catch any delete errors.
                     Try
                         ' If the file is "." or "..", do nothing
@@ -606,10 +606,10 @@ Partial Public Class Main
 
                 ' "." and ".." are skipped so recursion never revisits the parent or the folder
                 ' itself.
-                Dim i As TestFtp.Utilities.FTP.FTPfileInfo = New TestFtp.Utilities.FTP.FTPfileInfo(Item, Path)
+                Dim i As myFtp.FTPfileInfo = New myFtp.FTPfileInfo(Item, Path)
 
                 ' If this item is a file.
-                If i.FileType = TestFtp.Utilities.FTP.FTPfileInfo.DirectoryEntryTypes.File Then
+                If i.FileType = myFtp.FTPfileInfo.DirectoryEntryTypes.File Then
                     Try
                         ' If the file is "." or "..", do nothing
                         If i.Filename = "." Or i.Filename = ".." Then

@@ -227,7 +227,7 @@ Partial Public Class Main
                     item.Resume()
                     ' The status text is taken from the transfer's direction, so a resumed row
                     ' reads "Downloading" or "Uploading" again.
-                    If item.direction = myFtp.FTPDirection.Download Then
+                    If item.direction = myFtp.FTPDirection.Down Then
                         dtgProgress.SelectedRows(0).Cells(12).Value = "Downloading"
                     Else
                         dtgProgress.SelectedRows(0).Cells(12).Value = "Uploading"
@@ -362,10 +362,10 @@ Partial Public Class Main
 
                         ' The item's own direction is forwarded so RemoveProgressBar receives the
                         ' matching enum value.
-                        If item.direction = myFtp.FTPDirection.Download Then
-                            RemoveProgressBar(item.name, item.localPath, item.remotePath, "REMOVE", myFtp.FTPDirection.Download, "")
+                        If item.direction = myFtp.FTPDirection.Down Then
+                            RemoveProgressBar(item.name, item.localPath, item.remotePath, "REMOVE", myFtp.FTPDirection.Down, "")
                         Else
-                            RemoveProgressBar(item.name, item.localPath, item.remotePath, "REMOVE", myFtp.FTPDirection.Upload, "")
+                            RemoveProgressBar(item.name, item.localPath, item.remotePath, "REMOVE", myFtp.FTPDirection.Up, "")
                         End If
                         Exit Sub
                     Catch ex As Exception

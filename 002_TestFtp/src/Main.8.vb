@@ -134,12 +134,12 @@ Partial Public Class Main
                         ' queueing anything.
                         If MessageBox.Show(Me, tx, "Scheduled Transfer,File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                             If (FTPI.dirFlag = True) Then
-                                AddRowsToGrid(FTPI, FTPDirection.FTPupload, "Scheduled", "Uploading")
+                                AddRowsToGrid(FTPI, FTPDirection.Up, "Scheduled", "Uploading")
                                 Me.queue.queuedItems.Add(FTPI)
                                 Me.Cursor = Cursors.Default
                                 Exit Sub
                             Else
-                                AddRowsToGrid(FTPI, FTPDirection.FTPupload, "Scheduled", "Uploading")
+                                AddRowsToGrid(FTPI, FTPDirection.Up, "Scheduled", "Uploading")
                                 Me.queue.queuedItems.Add(FTPI)
                                 Me.Cursor = Cursors.Default
                                 Exit Sub
@@ -153,10 +153,10 @@ Partial Public Class Main
                 Next
                 ' No name clash, so the item is queued without asking.
                 If (FTPI.dirFlag = True) Then
-                    AddRowsToGrid(FTPI, FTPDirection.FTPupload, "Scheduled", "Uploading")
+                    AddRowsToGrid(FTPI, FTPDirection.Up, "Scheduled", "Uploading")
                     Me.queue.queuedItems.Add(FTPI)
                 Else
-                    AddRowsToGrid(FTPI, FTPDirection.FTPupload, "Scheduled", "Uploading")
+                    AddRowsToGrid(FTPI, FTPDirection.Up, "Scheduled", "Uploading")
                     Me.queue.queuedItems.Add(FTPI)
                 End If
             Catch ex As Exception
@@ -211,12 +211,12 @@ Partial Public Class Main
 
                     If MessageBox.Show(Me, tx, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         If (FTPI.dirFlag = True) Then
-                            AddRowsToGrid(FTPI, FTPDirection.FTPdwnload, "Scheduled", "Downloading")
+                            AddRowsToGrid(FTPI, FTPDirection.Down, "Scheduled", "Downloading")
                             Me.queue.queuedItems.Add(FTPI)
                             Me.Cursor = Cursors.Default
                             Exit Sub
                         Else
-                            AddRowsToGrid(FTPI, FTPDirection.FTPdwnload, "Scheduled", "Downloading")
+                            AddRowsToGrid(FTPI, FTPDirection.Down, "Scheduled", "Downloading")
                             Me.queue.queuedItems.Add(FTPI)
                             Me.Cursor = Cursors.Default
                             Exit Sub
@@ -227,12 +227,12 @@ Partial Public Class Main
                     End If
                 Else
                     If (FTPI.dirFlag = True) Then
-                        AddRowsToGrid(FTPI, FTPDirection.FTPdwnload, "Scheduled", "Downloading")
+                        AddRowsToGrid(FTPI, FTPDirection.Down, "Scheduled", "Downloading")
                         Me.queue.queuedItems.Add(FTPI)
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     Else
-                        AddRowsToGrid(FTPI, FTPDirection.FTPdwnload, "Scheduled", "Downloading")
+                        AddRowsToGrid(FTPI, FTPDirection.Down, "Scheduled", "Downloading")
                         Me.queue.queuedItems.Add(FTPI)
                         Me.Cursor = Cursors.Default
                         Exit Sub
@@ -546,7 +546,7 @@ Partial Public Class Main
             ' lvRemote.Tag is the remote folder on display, so the source is that folder plus the
             ' item's name.
             ftpfile.remotePath = lvRemote.Tag + "/" + ftpfile.name
-            ftpfile.direction = FTPDirection.FTPdwnload
+            ftpfile.direction = FTPDirection.Down
 
             ' Sub-item 4 holds the type text, and "Folder" marks a directory.
             If (item.SubItems(4).Text = "Folder") Then
@@ -567,7 +567,7 @@ Partial Public Class Main
                 tx = "Do you want to overwrite ?"
 
                 If MessageBox.Show(Me, tx, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                    AddRowsToGrid(ftpfile, FTPDirection.FTPdwnload, "Manual", "In Queue")
+                    AddRowsToGrid(ftpfile, FTPDirection.Down, "Manual", "In Queue")
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
@@ -575,7 +575,7 @@ Partial Public Class Main
                     Exit Sub
                 End If
             End If
-            AddRowsToGrid(ftpfile, FTPDirection.FTPdwnload, "Manual", "In Queue")
+            AddRowsToGrid(ftpfile, FTPDirection.Down, "Manual", "In Queue")
         Catch
         End Try
         Me.Cursor = Cursors.Default

@@ -65,7 +65,7 @@ Partial Public Class Main
                             If IO.File.Exists(tempValue) Then
                                 sourceInfo.dirFlag = False
                                 sourceInfo.size = GetFileSize(tempValue)
-                                sourceInfo.direction = FTPDirection.Put
+                                sourceInfo.direction = FTPDirection.Up
                             Else
                                 sourceInfo.dirFlag = True
                             End If
@@ -100,7 +100,7 @@ Partial Public Class Main
                             ' The remote path is rebuilt from the folder now shown in the remote
                             ' list (lvRemote.Tag) plus the row's name, not read from cell 6.
                             sourceInfo.remotePath = lvRemote.Tag + "/" + sourceInfo.name
-                            sourceInfo.direction = FTPDirection.Get
+                            sourceInfo.direction = FTPDirection.Down
                             ' Download rows record folder versus file in the row header cell. Size
                             ' comes from cell 3.
                             If dtgProgress.Rows(I).HeaderCell.Value = "Directory" Then
@@ -188,7 +188,7 @@ Partial Public Class Main
                 sourceInfo.localPath = Me.expCB.SelectedItem.CShItem.Path & "\" & sourceInfo.name
             End If
             sourceInfo.remotePath = lvRemote.Tag + "/" + sourceInfo.name
-            sourceInfo.direction = FTPDirection.Get 'DOWNLOAD
+            sourceInfo.direction = FTPDirection.Down 'DOWNLOAD
             ' Column 4 of the remote list holds the type text, and only the exact value "Folder"
             ' marks a directory. Columns 1 and 2 supply the size and date.
             If item.SubItems(4).Text = "Folder" Then
@@ -225,7 +225,7 @@ Partial Public Class Main
         Dim fileInfo As FTPItem = CType(e.Data.GetData(GetType(FTPItem)), FTPItem)
 
         If Not ftp Is Nothing Then
-            If Not fileInfo Is Nothing And fileInfo.direction = FTPDirection.Get Then
+            If Not fileInfo Is Nothing And fileInfo.direction = FTPDirection.Down Then
                 ' Whether the target already exists is judged from the local path, for both files
                 ' and folders. Choosing No abandons the drop without adding a row or queuing
                 ' anything.
@@ -236,10 +236,10 @@ Partial Public Class Main
                         If fileInfo.dirFlag Then
                             ' The grid row is added before the item is queued, so the progress
                             ' view shows it as Downloading from the start.
-                            AddRowsToGrid(fileInfo, FTPDirection.Get, "Manual", "Downloading")
+                            AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Downloading")
                             queue.queuedItems.Add(fileInfo)
                         Else
-                            AddRowsToGrid(fileInfo, FTPDirection.Get, "Manual", "Downloading")
+                            AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Downloading")
                             queue.queuedItems.Add(fileInfo)
                         End If
                     Else
@@ -247,10 +247,10 @@ Partial Public Class Main
                     End If
                 Else
                     If fileInfo.dirFlag Then
-                        AddRowsToGrid(fileInfo, FTPDirection.Get, "Manual", "Downloading")
+                        AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Downloading")
                         queue.queuedItems.Add(fileInfo)
                     Else
-                        AddRowsToGrid(fileInfo, FTPDirection.Get, "Manual", "Downloading")
+                        AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Downloading")
                         queue.queuedItems.Add(fileInfo)
                     End If
                 End If
@@ -278,7 +278,7 @@ Partial Public Class Main
                 sourceInfo.dirFlag = False
                 sourceInfo.size = GetFileSize(strlocalPath)
                 sourceInfo.date = File.GetCreationTime(strlocalPath)
-                sourceInfo.direction = FTPDirection.Put
+                sourceInfo.direction = FTPDirection.Up
             Else
                 sourceInfo.dirFlag = True
             End If
@@ -318,7 +318,7 @@ Partial Public Class Main
         Dim fileInfo As FTPItem = CType(e.Data.GetData(GetType(FTPItem)), FTPItem)
 
         If Not ftp Is Nothing Then
-            If Not fileInfo Is Nothing And fileInfo.direction = FTPDirection.Put Then
+            If Not fileInfo Is Nothing And fileInfo.direction = FTPDirection.Up Then
 
                 Dim I As Integer
                 ' The loop returns after the first name match, whatever the answer. This means an
@@ -331,10 +331,10 @@ Partial Public Class Main
                         If MessageBox.Show(Me, msg, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
                             If fileInfo.dirFlag Then
-                                AddRowsToGrid(fileInfo, FTPDirection.Get, "Manual", "Uploading")
+                                AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Uploading")
                                 queue.queuedItems.Add(fileInfo)
                             Else
-                                AddRowsToGrid(fileInfo, FTPDirection.Put, "Manual", "Uploading")
+                                AddRowsToGrid(fileInfo, FTPDirection.Up, "Manual", "Uploading")
                                 queue.queuedItems.Add(fileInfo)
                             End If
                         Else
@@ -346,10 +346,10 @@ Partial Public Class Main
                 Next
 
                 If fileInfo.dirFlag Then
-                    AddRowsToGrid(fileInfo, FTPDirection.Get, "Manual", "Uploading")
+                    AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Uploading")
                     queue.queuedItems.Add(fileInfo)
                 Else
-                    AddRowsToGrid(fileInfo, FTPDirection.Put, "Manual", "Uploading")
+                    AddRowsToGrid(fileInfo, FTPDirection.Up, "Manual", "Uploading")
                     queue.queuedItems.Add(fileInfo)
                 End If
             End If
