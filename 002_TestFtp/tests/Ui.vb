@@ -50,7 +50,7 @@ Public Module Ui
     Public Sub PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 20000)
         Dim until As Date = Now.AddMilliseconds(timeoutMs)
         While Not condition()
-            If Now > until Then Throw New TimeoutException("condition not met")
+            If Now > until Then Throw New TimeoutException("condition not met; dialogs: " & String.Join(" | ", Dialogs))
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
