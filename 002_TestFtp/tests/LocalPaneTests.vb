@@ -14,7 +14,6 @@ Public Class LocalPaneTests
         File.WriteAllText(Path.Combine(root, "sub", "g.txt"), "g")
         File.WriteAllText(Path.Combine(root, "f.txt"), "f")
         Reset()
-        TestFtp.GloBals.Demo = Nothing ' a trial run by the licence tests leaves "Y"
         main = OpenMain()
         cb = CType(Ctl(main, "expCB"), ExpCombo)
         lv = CType(Ctl(main, "expLV"), ExpList)

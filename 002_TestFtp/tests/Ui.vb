@@ -22,6 +22,7 @@ Public Module Ui
         For Each table As String In {"SiteMgr", "Schedular", "log", "tbl_url"}
             Sql("delete from " & table)
         Next
+        TestFtp.GloBals.Demo = Nothing ' a trial run by the licence tests leaves "Y"
         Dialogs.Clear()
         Answer = DialogResult.OK
         OnDialog = Nothing
