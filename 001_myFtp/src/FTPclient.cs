@@ -63,8 +63,7 @@ namespace myFtp
         {
             try
             {
-                GetFileSize(filename);
-                return true;
+                return FileEntry(filename) != null;
             }
             catch (WebException ex)
             {
@@ -77,10 +76,23 @@ namespace myFtp
 
         public long GetFileSize(string filename)
         {
-            using (FtpWebResponse response = (FtpWebResponse)GetRequest(filename, WebRequestMethods.Ftp.GetFileSize).GetResponse())
-            {
-                return response.ContentLength;
-            }
+            FTPfileInfo file = FileEntry(filename);
+            if (file == null)
+                throw new FileNotFoundException("No such file on the server", filename);
+            return file.Size;
+        }
+
+        /// <summary>
+        /// The file's entry in its folder's listing, or null. Mono's FtpWebRequest sends SIZE without
+        /// switching to binary, and servers may refuse SIZE in ASCII mode (pyftpdlib does).
+        /// </summary>
+        private FTPfileInfo FileEntry(string filename)
+        {
+            int slash = filename.LastIndexOf('/');
+            foreach (FTPfileInfo info in ListDirectoryDetail(slash > 0 ? filename.Substring(0, slash) : "/"))
+                if (info.Filename == filename.Substring(slash + 1) && info.FileType == FTPfileInfo.DirectoryEntryTypes.File)
+                    return info;
+            return null;
         }
 
         /// <summary>The entries of the folder, without "." and "..".</summary>

@@ -36,6 +36,8 @@ Partial Public Class Main
         Dim flagScheduleAvailable As Boolean
         Dim TimeMinHrStr As String
         Dim TimeMinHr As String
+        ' Mono's Application.Exit below raises FormClosing again, endlessly; that inner call ends here.
+        If e.CloseReason = CloseReason.ApplicationExitCall Then Exit Sub
         ' A Windows shutdown skips the schedule check and exits at once, unless res is True.
         If e.CloseReason <> CloseReason.WindowsShutDown Or res = True Then
             ' Reloads today's active schedules, so any task added or disabled since startup is

@@ -629,7 +629,8 @@ Partial Public Class Main
     End Sub
 
     Private Sub DispMsg()
-
+        ' Started on a new thread; Mono's WinForms fails with a window run on a second thread.
+        If InvokeRequired Then BeginInvoke(New MethodInvoker(AddressOf DispMsg)) : Return
         ' Shows a modal notice that a scheduled job has finished.
         Dim msgForm As New myMessagebox("Your Scheduled Job is Finished")
         msgForm.ShowDialog()

@@ -783,10 +783,64 @@ Partial Public Class Main
     ''' After the modal new-task dialog closes, the task list and the schedule are reloaded so that
     ''' any task it saved appears.
     ''' </summary>
-    Private Sub TaskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TaskToolStripMenuItem.Click
+    Private Sub TaskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TaskToolStripMenuItem.Click, AddNewToolStripMenuItem.Click
         Dim NewTask As New NewTask
         NewTask.ShowDialog()
         FillTasksNEW()
         FILLSchedule()
+    End Sub
+
+    ''' <summary>
+    ''' Edits the task chosen in lstTask as the scheduler window's Edit Task does, then reloads the
+    ''' task list and the schedule.
+    ''' </summary>
+    Private Sub EditTaskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditTaskToolStripMenuItem.Click
+        If lstTask.SelectedItems.Count > 0 Then
+            If MessageBox.Show(" Are Sure Want to Edit This Task " + lstTask.SelectedItems(0).Text, "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
+                Exit Sub
+            End If
+            Dim cm As New SQLite.SQLiteCommand("select id from  Schedular where taskname=@TaskName and status='Y'", cn)
+            cm.Parameters.AddWithValue("@TaskName", lstTask.SelectedItems(0).Text)
+            If cn.State = ConnectionState.Closed Then cn.Open()
+            Dim frm As New frmTaskEdit(CInt(cm.ExecuteScalar))
+            cn.Close()
+            frm.ShowDialog()
+            FillTasksNEW()
+            FILLSchedule()
+        Else
+            MessageBox.Show("Please Select A Task To Edit", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the task chosen in lstTask as the scheduler window's Delete Task does (Status goes
+    ''' to 'N'), then reloads the task list and the schedule.
+    ''' </summary>
+    Private Sub DeleteTaskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteTaskToolStripMenuItem.Click
+        If lstTask.SelectedItems.Count > 0 Then
+            If MessageBox.Show(" Are Sure Want to Delete This Task " + lstTask.SelectedItems(0).Text, "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
+                Exit Sub
+            End If
+            Try
+                Dim cm As New SQLite.SQLiteCommand("Update Schedular set Status='N' where TaskName=@TaskName and Status='Y'", cn)
+                cm.Parameters.AddWithValue("@TaskName", lstTask.SelectedItems(0).Text)
+                If cn.State = ConnectionState.Closed Then cn.Open()
+                cm.ExecuteNonQuery()
+                MessageBox.Show("Successfully Deleted", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Catch ex As Exception
+                MessageBox.Show("Sorry !Error Occured!Please Try Again", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If cn.State = ConnectionState.Open Then cn.Close()
+            End Try
+            FillTasksNEW()
+            FILLSchedule()
+        Else
+            MessageBox.Show("Please Select A Task To Delete", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
+
+    Private Sub ViewLogToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewLogToolStripMenuItem.Click
+        Dim frmScd As New frmViewScheduledTak
+        frmScd.ShowDialog()
     End Sub
 End Class

@@ -167,17 +167,13 @@ Public Class NewTask
                 MessageBox.Show("Plese Select Month Days", "SyncQuick FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            ' When the chosen day has already passed this month, a date string for that day in the
-            ' following month is built and converted to a Date; otherwise the date stays in this
-            ' month, so today the 10th with 25 chosen gives +15 days.
+            ' When the chosen day has already passed this month, the date is that day in the
+            ' following month; otherwise the date stays in this month, so today the 10th with 25
+            ' chosen gives +15 days.
             If Date.Now.Date.Day > Val(cmbMonthly.Text) Then
                 Dim T1 As Date
                 Try
-                    If Val(cmbMonthly.Text) > 9 Then
-                        T1 = "#" + (Val(Date.Now.Month + 1)).ToString + "/" + cmbMonthly.Text + "/" + (Date.Now.Year).ToString + "#"
-                    Else
-                        T1 = "#" + cmbMonthly.Text + "/" + (Val(Date.Now.Month + 1)).ToString + "/" + (Date.Now.Year).ToString + "#"
-                    End If
+                    T1 = New Date(Date.Now.Year, Date.Now.Month, 1).AddMonths(1).AddDays(Val(cmbMonthly.Text) - 1)
                 Catch ex As Exception
 
                 End Try

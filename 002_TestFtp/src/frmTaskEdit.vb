@@ -124,7 +124,7 @@ Public Class frmTaskEdit
                 Me.radSelDate.Checked = True
                 Me.dtpSelDate.Value = CDate(ds.Tables(0).Rows(0).Item(9).ToString)
             End If
-            Me.dtpTime.Text = (ds.Tables(0).Rows(0).Item(10).ToString)
+            Me.dtpTime.Value = Date.Parse(ds.Tables(0).Rows(0).Item(10).ToString)
             ' A value other than "U" or "D" leaves both direction buttons unchecked, and
             ' btnSave_Click then saves the task as an upload.
             If ds.Tables(0).Rows(0).Item(11).ToString = "U" Then
