@@ -913,7 +913,11 @@ Partial Public Class Main
     ''' the newest line shows first; the whole text is rebuilt on every call.
     ''' </summary>
     Public Sub updateReply(ByVal s As String)
-
+        ' Transfer threads report replies too; the log box is changed on its own thread only.
+        If InvokeRequired Then
+            BeginInvoke(New myFtp.UpdateReply(AddressOf updateReply), s)
+            Exit Sub
+        End If
         rtbLog.Text = (s + vbNewLine + rtbLog.Text)
 
     End Sub

@@ -603,9 +603,10 @@ Partial Public Class Main
 
                     ' Removing a row shortens the grid, so both indexes are moved back by one to
                     ' keep within the remaining rows.
-                    dtgProgress.Rows.RemoveAt(Lindex)
+                    dtgProgress.Rows.RemoveAt(Bindex)
                     Bindex = Bindex - 1
                     Lindex = Lindex - 1
+                    Continue For
                 End If
                 dtgProgress.Rows(Bindex).Cells(12).Value = "Remove Selected"
                 ' Each row is logged with its cells 4, 9, 10 and 12, the current time and cell 13

@@ -331,7 +331,7 @@ Partial Public Class Main
                         If MessageBox.Show(Me, msg, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
                             If fileInfo.dirFlag Then
-                                AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Uploading")
+                                AddRowsToGrid(fileInfo, FTPDirection.Up, "Manual", "Uploading")
                                 queue.queuedItems.Add(fileInfo)
                             Else
                                 AddRowsToGrid(fileInfo, FTPDirection.Up, "Manual", "Uploading")
@@ -346,7 +346,7 @@ Partial Public Class Main
                 Next
 
                 If fileInfo.dirFlag Then
-                    AddRowsToGrid(fileInfo, FTPDirection.Down, "Manual", "Uploading")
+                    AddRowsToGrid(fileInfo, FTPDirection.Up, "Manual", "Uploading")
                     queue.queuedItems.Add(fileInfo)
                 Else
                     AddRowsToGrid(fileInfo, FTPDirection.Up, "Manual", "Uploading")
