@@ -22,11 +22,9 @@ Public Class SchedulerTests
         OnDialog = Sub(f As Form) f.BeginInvoke(New MethodInvoker(Sub() If handlers.ContainsKey(f.Name) Then handlers(f.Name)(f) Else f.Close()))
     End Sub
 
-    ''' <summary>Empties the tables, saves the site "conn" for the shared server and leaves the
-    ''' trial's notice (Demo, set by the licence tests) out.</summary>
+    ''' <summary>Empties the tables and saves the site "conn" for the shared server.</summary>
     Private Shared Sub ResetWithSite()
         Reset()
-        TestFtp.GloBals.Demo = ""
         Sql("insert into SiteMgr (slno, SiteName, host, username, ftpPassword, port, status) values (1, 'conn', '127.0.0.1', @p0, @p1, 21, 'Y')", FtpUser, FtpPass)
     End Sub
 

@@ -6,7 +6,6 @@ Public Class SiteTests
 
     Public Sub New()
         Reset()
-        TestFtp.GloBals.Demo = Nothing ' a licence test may leave the trial's notice on
         Site("a", "/sites_a")
         Site("b", "/sites_b")
         main = OpenMain()
