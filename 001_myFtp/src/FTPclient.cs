@@ -58,7 +58,7 @@ namespace myFtp
             }
         }
 
-        /// <summary>True when the server can tell the file's size, false when it answers 550.</summary>
+        /// <summary>True when the file is listed in its folder, false when it is not (or the folder answers 550).</summary>
         public bool FtpFileExists(string filename)
         {
             try

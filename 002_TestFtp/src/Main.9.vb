@@ -799,10 +799,7 @@ Partial Public Class Main
             If MessageBox.Show(" Are Sure Want to Edit This Task " + lstTask.SelectedItems(0).Text, "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
                 Exit Sub
             End If
-            Dim cm As New SQLite.SQLiteCommand("select id from  Schedular where taskname=@TaskName and status='Y'", cn)
-            cm.Parameters.AddWithValue("@TaskName", lstTask.SelectedItems(0).Text)
-            If cn.State = ConnectionState.Closed Then cn.Open()
-            Dim frm As New frmTaskEdit(CInt(cm.ExecuteScalar))
+            Dim frm As New frmTaskEdit(Schedular.GetSlNo(lstTask.SelectedItems(0).Text))
             cn.Close()
             frm.ShowDialog()
             FillTasksNEW()

@@ -139,7 +139,7 @@ Public Class Schedular
     ''' name, the id of the first one returned is used. No row (Nothing) or a null id (DBNull) both
     ''' map to 0. The connection is opened here if it is closed, but it is not closed again.
     ''' </summary>
-    Private Function GetSlNo(ByVal TaskName As String) As Integer
+    Friend Shared Function GetSlNo(ByVal TaskName As String) As Integer
         Dim cm As New SQLiteCommand
         cm.CommandType = CommandType.Text
         cm.Connection = cn
