@@ -42,9 +42,7 @@ Public Class LocalPaneTests
     Private Function Pick(ByVal name As String) As ListViewItem
         lv.Focus()
         Pump(50)
-        Dim item As ListViewItem = lv.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
-        item.Selected = True
-        item.Focused = True
+        Dim item As ListViewItem = Ui.Pick(lv, name)
         Pump(50)
         Return item
     End Function
@@ -55,17 +53,6 @@ Public Class LocalPaneTests
         Pump(50)
         Click(main, item)
         Pump(50)
-    End Sub
-
-    ''' <summary>Types the name into the list's open label edit box and presses Enter.</summary>
-    Private Sub TypeLabel(ByVal text As String)
-        Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim items As Object = GetType(ListView).GetField("item_control", flags).GetValue(lv)
-        Dim box As TextBox = CType(items.GetType.GetField("edit_text_box", flags).GetValue(items), TextBox)
-        Assert.True(box IsNot Nothing AndAlso box.Visible, "no label edit")
-        box.Text = text
-        CallOn(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Pump(100)
     End Sub
 
     <Fact>
@@ -113,9 +100,9 @@ Public Class LocalPaneTests
     <Fact>
     Public Sub NewFolderFromButtonMenuAndToolbar()
         Click(main, "btnNew")
-        TypeLabel("one")
+        TypeLabel(lv, "one")
         Menu("mnuNewFOlderLocal")
-        TypeLabel("two")
+        TypeLabel(lv, "two")
         lv.Focus()
         Pump(50)
         Click(main, "NewFolder")
@@ -130,11 +117,11 @@ Public Class LocalPaneTests
     Public Sub RenameFromMenuAndToolbar()
         Pick("f.txt")
         Menu("mnuRename")
-        TypeLabel("r.txt")
+        TypeLabel(lv, "r.txt")
         Assert.True(File.Exists(Path.Combine(root, "r.txt")))
         Pick("sub")
         Click(main, "btnRename")
-        TypeLabel("sub2")
+        TypeLabel(lv, "sub2")
         Assert.True(File.Exists(Path.Combine(root, "sub2", "g.txt")))
         Assert.Equal({"sub2", "r.txt"}, Names())
     End Sub

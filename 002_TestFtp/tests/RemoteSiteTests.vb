@@ -46,21 +46,6 @@ Public Class RemoteSiteTests
         Return Remotes.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n).ToArray()
     End Function
 
-    ''' <summary>Selects and focuses the named remote entry, as clicking it does.</summary>
-    Private Function Pick(ByVal name As String) As ListViewItem
-        Dim item As ListViewItem = Remotes.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
-        item.Selected = True
-        item.Focused = True
-        Return item
-    End Function
-
-    ''' <summary>Types into the open label edit of lvRemote and presses Enter.</summary>
-    Private Sub TypeLabel(ByVal text As String)
-        Dim box As TextBox = CType(Ctl(Ctl(Remotes, "item_control"), "edit_text_box"), TextBox)
-        box.Text = text
-        CallOn(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-    End Sub
-
     ''' <summary>Right-clicks lvRemote and chooses the named item of its menu.</summary>
     Private Sub RemoteMenu(ByVal item As String)
         CType(Ctl(main, "cmuRemoteList"), ContextMenuStrip).Show(Remotes, 5, 5)
@@ -95,7 +80,7 @@ Public Class RemoteSiteTests
         Ctl(main, "txtPassword").Text = FtpPass
         Click(main, "btnConnect")
         PumpUntil(Function() Names.Contains("conn_quick"))
-        Dim folder As ListViewItem = Pick("conn_quick")
+        Dim folder As ListViewItem = Pick(Remotes, "conn_quick")
         Assert.Equal(0, folder.ImageIndex)
         Assert.Equal({"/", "Folder"}, {folder.SubItems(3).Text, folder.SubItems(4).Text})
         Assert.Equal("/", Ctl(main, "CmbRemoteCurrentDir").Text)
@@ -123,7 +108,7 @@ Public Class RemoteSiteTests
         File.WriteAllText(Path.Combine(local, "mine.txt"), "x")
         OpenSite(Remote("conn_site", "f.txt"), local)
         Assert.Equal({"127.0.0.1", FtpUser, FtpPass, "21"}, {"txtHost", "txtUserName", "txtPassword", "txtPort"}.Select(Function(n) CStr(Ctl(main, n).Text)))
-        Dim item As ListViewItem = Pick("f.txt")
+        Dim item As ListViewItem = Pick(Remotes, "f.txt")
         Assert.True(item.ImageIndex > 0)
         Assert.Equal({"1", "/conn_site", "File"}, {item.SubItems(1).Text, item.SubItems(3).Text, item.SubItems(4).Text})
         Assert.Equal("/conn_site", Ctl(main, "CmbRemoteCurrentDir").Text)
@@ -135,7 +120,7 @@ Public Class RemoteSiteTests
     Public Sub BrowseOpensFoldersGoesUpRefreshesAndChangesTheView()
         Dim sub1 As String = Remote("conn_browse", "a.txt", "sub/b.txt") & "/sub"
         OpenSite("/conn_browse")
-        Pick("sub")
+        Pick(Remotes, "sub")
         CallOn(Remotes, "OnDoubleClick", EventArgs.Empty)
         PumpUntil(Function() CStr(Remotes.Tag) = sub1)
         Assert.Equal({"b.txt"}, Names)
@@ -150,7 +135,7 @@ Public Class RemoteSiteTests
         RemoteMenu("mnuRemRefresh")
         Assert.Equal({"b.txt", "c.txt"}, Names)
         File.Delete(FtpRoot & sub1 & "/c.txt")
-        Pick("b.txt")
+        Pick(Remotes, "b.txt")
         Click(main, "btnRefresh")
         Assert.Equal({"b.txt"}, Names)
 
@@ -175,22 +160,22 @@ Public Class RemoteSiteTests
         Click(main, "NewFolder")
         Assert.Equal({"a.txt", "d", "n1", "n2"}, Names)
 
-        Pick("n1")
+        Pick(Remotes, "n1")
         RemoteMenu("mnuRemRen")
-        TypeLabel("n1r")
-        Pick("a.txt")
+        TypeLabel(Remotes, "n1r")
+        Pick(Remotes, "a.txt")
         Click(main, "btnRename")
-        TypeLabel("b.txt")
+        TypeLabel(Remotes, "b.txt")
         Assert.Equal({"b.txt", "d", "n1r", "n2"}, Names)
 
-        Pick("b.txt")
+        Pick(Remotes, "b.txt")
         RemoteMenu("MnuRemDel")
         PumpUntil(Function() Not Names.Contains("b.txt"))
-        Pick("d")
+        Pick(Remotes, "d")
         Remotes.Focus()
         Click(main, "btnDelete")
         PumpUntil(Function() Not Names.Contains("d"))
-        Pick("n2")
+        Pick(Remotes, "n2")
         CallOn(Remotes, "OnKeyDown", New KeyEventArgs(Keys.Delete))
         PumpUntil(Function() Not Names.Contains("n2"))
         Assert.Equal({"n1r"}, Directory.GetFileSystemEntries(dir).Select(Function(p) Path.GetFileName(p)))

@@ -75,11 +75,6 @@ Public Class TransferTests
     Private Shared Function Listed(ByVal lv As ListView, ByVal name As String) As Boolean
         Return lv.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = name)
     End Function
-    Private Shared Sub Pick(ByVal lv As ListView, ByVal name As String)
-        Dim it As ListViewItem = lv.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
-        it.Selected = True
-        it.Focused = True
-    End Sub
 
     ' Name, direction and status of a grid row.
     Private Function Row(ByVal i As Integer) As String

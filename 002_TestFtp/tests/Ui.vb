@@ -88,6 +88,25 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Selects and focuses the named item of a list, as clicking it does.</summary>
+    Public Function Pick(ByVal lv As ListView, ByVal name As String) As ListViewItem
+        Dim item As ListViewItem = lv.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
+        item.Selected = True
+        item.Focused = True
+        Return item
+    End Function
+
+    ''' <summary>Types the text into the list's open label edit box (Mono's) and presses Enter.</summary>
+    Public Sub TypeLabel(ByVal lv As ListView, ByVal text As String)
+        Const flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim items As Object = GetType(ListView).GetField("item_control", flags).GetValue(lv)
+        Dim box As TextBox = CType(items.GetType.GetField("edit_text_box", flags).GetValue(items), TextBox)
+        Assert.True(box IsNot Nothing AndAlso box.Visible, "no label edit")
+        box.Text = text
+        CallOn(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Pump(100)
+    End Sub
+
     ''' <summary>Creates Main as the program does once the licence check has passed.</summary>
     Public Function OpenMain() As TestFtp.Main
         TestFtp.GloBals.MainForm = New TestFtp.Main
