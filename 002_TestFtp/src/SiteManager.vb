@@ -67,7 +67,7 @@ Public Class SiteManager
     ''' <summary>
     ''' Loads one active profile by name into the detail fields. Columns are read by position,
     ''' following the same order AddNewRecord inserts: 0 key, 1 name, 2 host, 3 user, 4 password, 6
-    ''' login method, 11 remote folder, 12 local folder.
+    ''' login method, 8 port, 11 remote folder, 12 local folder.
     ''' </summary>
     Private Sub FillSiteDetails(ByVal SiteName As String)
         Dim cmd As New SQLiteCommand
@@ -96,6 +96,7 @@ Public Class SiteManager
             Me.radNormal.Checked = True
 
         End If
+        Me.txtPort.Text = ds.Tables(0).Rows(0).Item(8).ToString
         Me.txtRDir.Text = ds.Tables(0).Rows(0).Item(11).ToString
         Me.txtLDir.Text = ds.Tables(0).Rows(0).Item(12).ToString
     End Sub

@@ -129,6 +129,21 @@ Public Class SiteTests
     End Sub
 
     <Fact>
+    Public Sub EditingASiteKeepsItsPort()
+        Sql("update SiteMgr set port=2121 where SiteName='b'")
+        Modal("EditToolStripMenuItem", Sub(f)
+                                           Choose(f, "b")
+                                           Assert.Equal("2121", Ctl(f, "txtPort").Text)
+                                           Click(f, "btnEdit")
+                                           Fill(f, "txtUserName", "someone")
+                                           Click(f, "btnSave")
+                                       End Sub)
+        Assert.Equal("someone 2121", Row("b", "username,port"))
+        Ctl(main, "CmbSiteName").SelectedIndex = 1
+        Assert.Equal("2121", Ctl(main, "txtPort").Text)
+    End Sub
+
+    <Fact>
     Public Sub DeleteRemovesTheSiteFromTheLists()
         Modal("ViewDetailsToolStripMenuItem", Sub(f)
                                                   Choose(f, "a")
