@@ -5,7 +5,8 @@ Namespace CodeVendor.Controls
     ''' <summary>
     ''' A panel that draws a box (rounded by RoundCorners, filled with the background gradient or,
     ''' with PaintGroupBox, with CustomGroupBoxColor, optionally shadowed) and on its top edge the
-    ''' GroupImage and GroupTitle.
+    ''' GroupImage and GroupTitle. Its own background is transparent, so the controls on it, which
+    ''' take its BackColor, stand on the box.
     ''' </summary>
     Public Class Grouper
         Inherits UserControl
@@ -15,7 +16,8 @@ Namespace CodeVendor.Controls
         End Enum
 
         Public Sub New()
-            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
+            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
+            BackColor = Color.Transparent
         End Sub
 
         Public Property BackgroundColor As Color = Color.White
@@ -51,7 +53,7 @@ Namespace CodeVendor.Controls
                 g.DrawPath(pen, p)
             End Using
             Dim left = If(GroupImage Is Nothing, 10, 30)
-            Using b As New SolidBrush(BackColor), t As New SolidBrush(ForeColor)
+            Using b As New SolidBrush(If(PaintGroupBox, CustomGroupBoxColor, BackgroundColor)), t As New SolidBrush(ForeColor)
                 g.FillRectangle(b, left - 2, 0, title.Width + 4, title.Height)
                 g.DrawString(GroupTitle, Font, t, left, 0)
             End Using

@@ -95,7 +95,8 @@ Namespace ExplorerControls
     ''' <summary>
     ''' Holds the folder shown and its parents, root first. A folder under the desktop folder is
     ''' held as root, desktop folder, ..., folder (the desktop tops the chain, as on Windows), so at
-    ''' start item 0 is the root and item 1 the desktop folder, which is selected.
+    ''' start item 0 is the root and item 1 the desktop folder, which is selected once the control is
+    ''' made (when the form's handlers listen) unless the form has selected an item by then.
     ''' </summary>
     Public Class ExpCombo
         Inherits ComboBox
@@ -103,6 +104,12 @@ Namespace ExplorerControls
         Public Sub New()
             DropDownStyle = ComboBoxStyle.DropDownList
             SelectFolder(CShItem.DesktopDirectoryPath)
+            SelectedIndex = -1
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            If SelectedIndex < 0 Then SelectedIndex = Items.Count - 1
         End Sub
 
         Public Shadows Property SelectedItem As ExpComboItem

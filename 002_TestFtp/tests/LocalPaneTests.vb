@@ -1,10 +1,11 @@
-' Main's local pane (expCB, expLV and their buttons and menus), driven on a temp folder of its own.
+' Main's local pane (expCB, expLV and their buttons and menus), driven on a folder of its own made
+' in the start folder that the pane opens on.
 Imports ExplorerControls
 
 Public Class LocalPaneTests
     Implements IDisposable
 
-    Private ReadOnly root As String = Path.Combine(Path.GetTempPath(), "LocalPane" & Guid.NewGuid.ToString("N").Substring(0, 8))
+    Private ReadOnly root As String = Path.Combine(CShItem.DesktopDirectoryPath, "LocalPane" & Guid.NewGuid.ToString("N").Substring(0, 8))
     Private ReadOnly main As TestFtp.Main
     Private ReadOnly cb As ExpCombo
     Private ReadOnly lv As ExpList
@@ -58,7 +59,7 @@ Public Class LocalPaneTests
     <Fact>
     Public Sub ComboListAndHistoryNavigate()
         Assert.Equal({"sub", "f.txt"}, Names())
-        Assert.Equal({False, False, True}, Enabled("btnBack", "btnFoward", "btnUpOne"))
+        Assert.Equal({True, False, True}, Enabled("btnBack", "btnFoward", "btnUpOne")) ' the start folder is in the history
         Pick("sub")
         CallOn(lv, "OnItemActivate", EventArgs.Empty) ' as a double click does
         Assert.Equal(Path.Combine(root, "sub"), Shown())
@@ -67,7 +68,7 @@ Public Class LocalPaneTests
         Click(main, "btnBack")
         Assert.Equal(root, Shown())
         Assert.Equal({"sub", "f.txt"}, Names())
-        Assert.Equal({False, True}, Enabled("btnBack", "btnFoward"))
+        Assert.Equal({True, True}, Enabled("btnBack", "btnFoward"))
         Click(main, "btnFoward")
         Assert.Equal({"g.txt"}, Names())
         Assert.Equal({True, False}, Enabled("btnBack", "btnFoward"))
@@ -78,6 +79,15 @@ Public Class LocalPaneTests
         cb.SelectedIndex = 0
         Assert.Equal({False, False}, Enabled("btnUpOne", "btnFoward"))
         Assert.Empty(Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub BackReturnsToTheStartFolderWhoseUpIsTheRoot()
+        Click(main, "btnBack")
+        Assert.Equal(CShItem.DesktopDirectoryPath, Shown())
+        Assert.Equal({False, True, True}, Enabled("btnBack", "btnFoward", "btnUpOne"))
+        Click(main, "btnUpOne")
+        Assert.Equal("/", Shown())
     End Sub
 
     <Fact>
