@@ -46,9 +46,9 @@ Public Class FTPQueue
     End Sub
     ''' <summary>
     ''' Takes items from the front one at a time. A running item is asked to pause and stays out of
-    ''' the list; any other item is appended again at the back. The loop therefore ends only once
-    ''' every entry has been found running. Exceptions are swallowed and leave the current item
-    ''' removed.
+    ''' the list; one whose thread is not started yet is appended again at the back, and any other
+    ''' (ended or already paused) is dropped. The loop therefore ends once every entry has been
+    ''' paused or dropped. Exceptions are swallowed and leave the current item removed.
     ''' </summary>
     Public Sub Pause()
         While (PausedItem.Count > 0)
@@ -57,9 +57,11 @@ Public Class FTPQueue
                 PausedItem.RemoveAt(0)
                 totalThreads += 1
                 Debug.WriteLine("Total threads = " + totalThreads.ToString)
-                If item.ThreadState = System.Threading.ThreadState.Running Then
+                ' Transfer threads are background threads, and one blocked in a call (WaitSleepJoin)
+                ' is still running its transfer, so neither flag counts here.
+                If (item.ThreadState And Not (System.Threading.ThreadState.Background Or System.Threading.ThreadState.WaitSleepJoin)) = System.Threading.ThreadState.Running Then
                     item.pause()
-                Else
+                ElseIf (item.ThreadState And System.Threading.ThreadState.Unstarted) <> 0 Then
                     PausedItem.Add(item)
                 End If
             Catch ex As Exception

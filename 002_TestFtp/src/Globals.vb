@@ -132,8 +132,8 @@ Module GloBals
     ''' <summary>
     ''' Deletes the folder tree from the bottom up: files are removed, subfolders are recursed into,
     ''' and the folder itself goes last. Returns False if the folder does not exist, or if any step
-    ''' throws, after showing the exception message. Nested calls show their own errors, and their
-    ''' results are ignored here.
+    ''' throws, after showing the exception message. Nested calls show their own errors; a subfolder
+    ''' left behind by one makes this call return False too, without a further message.
     ''' </summary>
     Function DeleteDir(ByVal Src As String) As Boolean
         Try
@@ -168,7 +168,8 @@ Module GloBals
                     Dim objDirInfo As New IO.DirectoryInfo(strDirOrFile)
 
                     ' Reached only for a folder the first loop left behind: an empty one is
-                    ' deleted directly, otherwise it is recursed into below.
+                    ' deleted directly, otherwise its deletion already failed and this one fails
+                    ' too, below.
                     If objDirInfo.GetDirectories.Length = 0 And _
                         objDirInfo.GetFiles.Length = 0 Then
                         objDirInfo.Delete()
@@ -179,9 +180,10 @@ Module GloBals
                 ' Entries already deleted are no longer found as folders and fall through to
                 ' File.Delete, which does nothing for a missing file.
                 If System.IO.Directory.Exists(strDirOrFile) Then
-                    ' This represents a directory
+                    ' This represents a directory that the first loop could not delete; its error
+                    ' has been shown already.
 
-                    DeleteDir(strDirOrFile)
+                    Return False
                 Else
                     ' This represents a file
                     System.IO.File.Delete(strDirOrFile)

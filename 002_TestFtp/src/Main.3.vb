@@ -151,13 +151,14 @@ Partial Public Class Main
     ''' </summary>
     Private Sub PingFtp()
         Do
-            Dim PingSender As New Ping()
-            Try
-                Dim Reply As PingReply = PingSender.Send(host)
-                ConnectedStatusLabel.Text = "   ping Status:-" + Reply.Status.ToString()
-            Catch ex As Exception
+            Using PingSender As New Ping()
+                Try
+                    Dim Reply As PingReply = PingSender.Send(host)
+                    ConnectedStatusLabel.Text = "   ping Status:-" + Reply.Status.ToString()
+                Catch ex As Exception
 
-            End Try
+                End Try
+            End Using
         Loop
     End Sub
     ''' <summary>
@@ -179,13 +180,13 @@ Partial Public Class Main
 
         Try
             ' ConnectDB must run before the fills, because they all use the shared connection cn.
-            ' Any failure here is swallowed, and the lists stay empty.
+            ' Any failure here is shown, and the lists stay empty.
             ConnectDB()
 
             FillQuickConnectSite()
             FILLSchedule()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Aligns the first schedule tick to the next whole minute. At 10:15:42 this gives 60 - 42
@@ -884,8 +885,8 @@ Partial Public Class Main
                 If txtPort.Text = "" Then
                     txtPort.Text = 21
                 End If
-                ' A non-numeric port makes Integer.Parse throw. The empty Catch then skips
-                ' connecting without showing any message.
+                ' A non-numeric port makes Integer.Parse throw. The Catch then skips connecting
+                ' and shows the error.
                 port = Integer.Parse(txtPort.Text)
                 ' The shared fields user, password, host and port are set before the thread
                 ' starts, because Connect reads them from there.
@@ -894,7 +895,8 @@ Partial Public Class Main
                 t.Start()
             End If
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Runs right after the thread starts, not when the login finishes. Connect sets its own
         ' wait cursor on the worker thread.
@@ -995,7 +997,8 @@ Partial Public Class Main
             End Try
 
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Runs on success and failure alike, so the wait cursor set at the start is always
             ' cleared.

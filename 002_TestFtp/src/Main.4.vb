@@ -239,8 +239,9 @@ Partial Public Class Main
             e.CancelEdit = True : lvRemote.LabelEdit = False
 
             ' An unchanged label clears Oldname but still falls through to the server call. A null
-            ' or empty label, as a cancelled edit gives, exits with no server call.
-            If e.Label = Oldname Then
+            ' or empty label, as a cancelled edit gives, exits with no server call, whatever Oldname
+            ' holds.
+            If e.Label = Oldname And e.Label <> vbNullString Then
                 Oldname = ""
             ElseIf e.Label = vbNullString Then
                 Oldname = ""
@@ -294,7 +295,8 @@ Partial Public Class Main
                 End Try
                 UpdateRemoteList()
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Oldname = ""
         Cursor = Cursors.Default
@@ -379,6 +381,7 @@ Partial Public Class Main
                 Me.BeginInvoke(flagDel)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
             Cursor = Cursors.Default
         End Try
@@ -410,6 +413,7 @@ Partial Public Class Main
         ' quick-connect handler runs with the same sender and arguments.
         Dim frmsitemgr As New SiteManager
         frmsitemgr.ShowDialog()
+        frmsitemgr.Dispose()
 
         If MAction = "Connect" Then
             btnQuickConnect1_Click(sender, e)
@@ -424,6 +428,7 @@ Partial Public Class Main
         siteForm.txtSite.Focus()
 
         siteForm.ShowDialog()
+        siteForm.Dispose()
 
         Me.Refresh()
         If frmSiteAction = "Connect" Then
@@ -436,6 +441,7 @@ Partial Public Class Main
         ' The wizard uses the same frmSiteAction signal as the new-site dialog.
         Dim frmconwizard As New frmSite
         frmconwizard.ShowDialog()
+        frmconwizard.Dispose()
         Me.Refresh()
         If frmSiteAction = "Connect" Then
             btnQuickConnect1_Click(sender, e)
@@ -459,6 +465,7 @@ Partial Public Class Main
         ' The URL dialog signals through MAction with "ConnectURL" rather than "Connect".
         Dim url As New frmConnectToURL
         url.ShowDialog()
+        url.Dispose()
         Me.Refresh()
         If MAction = "ConnectURL" Then
             btnQuickConnect1_Click(sender, e)

@@ -79,22 +79,23 @@ Partial Public Class Main
     ''' </summary>
     Private Sub UpdateLog(ByVal Progress As String, ByVal FinishedTime As String, ByVal ElapsedTime As String, ByVal RemainingTime As String, ByVal status As String, ByVal slno As Integer)
         Try
-            Dim cmdlog As SQLiteCommand = New SQLiteCommand
-            cmdlog.CommandType = CommandType.Text
-            cmdlog.Connection = cn
-            Dim result As String = ""
-            cmdlog.CommandText = "update log set Progress=@Progress,FinishedTime=@FinishedTime,ElapsedTime=@ElapsedTime,ReaminingTime=@RemainingTime,Status=@Status where slno=@slno"
-            cmdlog.Parameters.AddWithValue("@Progress", Progress)
-            cmdlog.Parameters.AddWithValue("@FinishedTime", FinishedTime)
-            cmdlog.Parameters.AddWithValue("@ElapsedTime", ElapsedTime)
-            cmdlog.Parameters.AddWithValue("@RemainingTime", RemainingTime)
-            cmdlog.Parameters.AddWithValue("@Status", status)
-            cmdlog.Parameters.AddWithValue("@slno", slno)
-            If cn.State = ConnectionState.Closed Then
-                cn.Open()
-            End If
+            Using cmdlog As SQLiteCommand = New SQLiteCommand
+                cmdlog.CommandType = CommandType.Text
+                cmdlog.Connection = cn
+                Dim result As String = ""
+                cmdlog.CommandText = "update log set Progress=@Progress,FinishedTime=@FinishedTime,ElapsedTime=@ElapsedTime,ReaminingTime=@RemainingTime,Status=@Status where slno=@slno"
+                cmdlog.Parameters.AddWithValue("@Progress", Progress)
+                cmdlog.Parameters.AddWithValue("@FinishedTime", FinishedTime)
+                cmdlog.Parameters.AddWithValue("@ElapsedTime", ElapsedTime)
+                cmdlog.Parameters.AddWithValue("@RemainingTime", RemainingTime)
+                cmdlog.Parameters.AddWithValue("@Status", status)
+                cmdlog.Parameters.AddWithValue("@slno", slno)
+                If cn.State = ConnectionState.Closed Then
+                    cn.Open()
+                End If
 
-            cmdlog.ExecuteNonQuery()
+                cmdlog.ExecuteNonQuery()
+            End Using
 
         Catch ex As Exception
 
@@ -424,7 +425,7 @@ Partial Public Class Main
         Dim dirs As System.IO.DirectoryInfo() = dir.GetDirectories()
 
         For Each Subdir As System.IO.DirectoryInfo In dirs
-            CreateRemDirectory(Subdir.Name, dirPath & "/" & dirItem, localpath & "\" & Subdir.Name)
+            CreateRemDirectory(Subdir.Name, dirPath.TrimEnd("/"c) & "/" & dirItem, localpath & "\" & Subdir.Name)
         Next
 
     End Sub

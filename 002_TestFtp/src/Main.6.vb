@@ -210,17 +210,17 @@ Partial Public Class Main
 
     ''' <summary>
     ''' Takes an Object so it can serve as a thread start routine. It deletes one remote file and
-    ''' then reloads the listing.
+    ''' then reloads the listing. The cursor and the message are set on the form's own thread.
     ''' </summary>
     Public Sub deleteRemoteFile(ByVal path As Object)
-        Me.Cursor = Cursors.WaitCursor
+        Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.WaitCursor))
         Try
             ftp.Delete(path)
             UpdateRemoteList()
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Invoke(New MethodInvoker(Sub() MessageBox.Show(Me, ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)))
         Finally
-            Me.Cursor = Cursors.Default
+            Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.Default))
         End Try
     End Sub
 
@@ -229,7 +229,7 @@ Partial Public Class Main
     ''' each subfolder, then removes the now-empty folder itself.
     ''' </summary>
     Private Sub DeleteRemoteFolder(ByVal Path As Object)
-        Me.Cursor = Cursors.WaitCursor
+        Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.WaitCursor))
         Try
             ' We cant delete anything unless it is empty, so first, we delete everything within the folder.
             Dim List() As String = ftp.Dir(Path, True)
@@ -270,18 +270,19 @@ Partial Public Class Main
 
         Catch ex As Exception
             ' If the listing or a nested step fails, removing the folder is still attempted once,
-            ' and a second failure is ignored.
+            ' and a second failure is shown.
             Try
                 ' On error, see if the folder is empty by just trying to remove it normally.
                 ftp.Rmdir(Path)
             Catch ex1 As Exception
                 Try
+                    Invoke(New MethodInvoker(Sub() MessageBox.Show(Me, ex1.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)))
                 Catch ex2 As Exception
 
                 End Try
             End Try
         Finally
-            Me.Cursor = Cursors.Default
+            Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.Default))
             ' The Finally block runs at every recursion level, so the listing is reloaded after
             ' each folder removal whenever Populating is False.
             If Populating = False Then
@@ -364,7 +365,7 @@ Partial Public Class Main
                 Dim searchItem As String
                 ' The candidate remote path is parent path & "/" & name, e.g. "/pub" and "a.txt"
                 ' give "/pub/a.txt", and it is compared with column 6 of every row. A match ends
-                ' the handler.
+                ' the handler unless the user chooses to continue.
                 For i As Integer = 0 To dtgProgress.Rows.Count - 1
                     searchItem = ""
                     If item.SubItems.Item(3).Text = "/" Then
@@ -373,9 +374,10 @@ Partial Public Class Main
                         searchItem = item.SubItems(3).Text & "/" & item.SubItems(0).Text
                     End If
                     If searchItem = dtgProgress.Rows.Item(i).Cells.Item(6).Value.ToString Then
-                        MessageBox.Show("This File is Already in Process!do You want to Continue", "Teldavia Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
-                        Me.Cursor = Cursors.Default
-                        Exit Sub
+                        If MessageBox.Show("This File is Already in Process!do You want to Continue", "Teldavia Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
+                            Me.Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     End If
                 Next
                 ftpItem = New myFtp.FTPItem(host, port)
@@ -404,7 +406,7 @@ Partial Public Class Main
                     ftpItem.dirFlag = False
                 End If
                 ' Size and date are assigned from the listing text. Text that cannot be converted
-                ' raises an error, the bare Catch swallows it, and nothing is queued.
+                ' raises an error, the Catch shows it, and nothing is queued.
                 ftpItem.size = item.SubItems.Item(1).Text
                 ftpItem.date = item.SubItems.Item(2).Text
                 ' The target counts as existing whether it is a file or a folder. Yes queues the
@@ -444,7 +446,8 @@ Partial Public Class Main
             Else
                 MessageBox.Show("File not selected for Download ! ")
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Error Occured During Reading Information of File/FOlder", "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -574,11 +577,14 @@ Partial Public Class Main
             If i.dirFlag = True Then
                 size = RemoteFolderSize(i.remotePath)
                 x = 0
-                For x = 0 To dtgProgress.Rows.Count - 1
-                    If dtgProgress.Rows(x).Cells(0).Value.ToString = i.name And dtgProgress.Rows(x).Cells(5).Value.ToString = i.localPath And dtgProgress.Rows(x).Cells.Item(6).Value.ToString = i.remotePath Then
-                        dtgProgress.Rows(x).Cells(3).Value = size.ToString
-                    End If
-                Next
+                ' The grid is read and written on the form's own thread.
+                Invoke(New MethodInvoker(Sub()
+                    For x = 0 To dtgProgress.Rows.Count - 1
+                        If dtgProgress.Rows(x).Cells(0).Value.ToString = i.name And dtgProgress.Rows(x).Cells(5).Value.ToString = i.localPath And dtgProgress.Rows(x).Cells.Item(6).Value.ToString = i.remotePath Then
+                            dtgProgress.Rows(x).Cells(3).Value = size.ToString
+                        End If
+                    Next
+                End Sub))
 
             End If
         ElseIf i.direction = myFtp.FTPDirection.Up Then

@@ -84,7 +84,7 @@ Partial Public Class Main
     ''' <summary>
     ''' Works in two separate steps, each opening and closing cn on its own: first it reads
     ''' MAX(slno) to pick the next number, then it inserts the row with that number. The number is
-    ''' returned to the caller.
+    ''' returned to the caller; a failure in either step is shown.
     ''' </summary>
     Private Function AddToLog(ByVal item As myFtp.FTPItem, ByVal direction As myFtp.FTPDirection, ByVal type As String, ByVal status As String) As Integer
         Dim newIndex As Integer
@@ -111,10 +111,11 @@ Partial Public Class Main
                 newIndex = CInt(lastNum) + 1 'INCREMENTS THE SEQUENCE ONE POINT
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return newIndex
         Finally
             ' Closes the connection even when the read failed. In that case newIndex keeps its
-            ' default of 0 and the insert below still runs with it.
+            ' default of 0 and no row is inserted.
             If cn.State = ConnectionState.Open Then
                 cn.Close()
             End If
@@ -128,11 +129,9 @@ Partial Public Class Main
             Dim directionStr As String = ""
             If direction = 0 Then directionStr = "Uploading"
             If direction = 1 Then directionStr = "Downloading"
-            ' These paths come from the currently selected local folder and the remote listview's
-            ' Tag plus the item name, not from the item's own paths. They can therefore differ
-            ' from grid cells 5 and 6.
-            Dim localPath As String = expCB.SelectedItem.CShItem.Path + "\" + item.name
-            Dim remotePath As String = lvRemote.Tag + "/" + item.name
+            ' The item's own paths, the same as grid cells 5 and 6.
+            Dim localPath As String = item.localPath
+            Dim remotePath As String = item.remotePath
             ' Fills fourteen columns in table order. The three empty literals sit where the grid
             ' keeps its empty cells 8 to 10.
             command.CommandText = "Insert into log values(@slno,@name,@remoteHost,@direction,@size,@progress,@localPath,@remotePath,@startTime,'','','',@type,@status)"
@@ -152,15 +151,14 @@ Partial Public Class Main
             End If
             command.ExecuteNonQuery()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If cn.State = ConnectionState.Open Then
                 cn.Close()
             End If
         End Try
 
-        ' The number is returned even if the insert threw. Any exception here is discarded, so the
-        ' caller gets no signal of failure.
+        ' The number is returned even if the insert threw; the failure has been shown.
         Return newIndex
     End Function
 

@@ -513,7 +513,7 @@ Partial Public Class Main
         Dim remotedir As String
         Try
             ' The remote path is built inside the loop, so with an empty grid no duplicate check
-            ' runs; a row whose column 6 matches ends the method, whichever button is chosen.
+            ' runs; a row whose column 6 matches ends the method unless the user chooses Yes.
             For i = 0 To dtgProgress.Rows.Count - 1
                 remotedir = ""
                 If item.SubItems(3).Text = "/" Then
@@ -523,9 +523,10 @@ Partial Public Class Main
                 End If
 
                 If (remotedir = dtgProgress.Rows.Item(i).Cells(6).Value.ToString()) Then
-                    MessageBox.Show("This File is Already in Process!do You want to Continue", "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
-                    Me.Cursor = Cursors.Default
-                    Exit Sub
+                    If MessageBox.Show("This File is Already in Process!do You want to Continue", "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 End If
 
             Next
@@ -555,7 +556,7 @@ Partial Public Class Main
                 ftpfile.dirFlag = False
             End If
             ' Size and date come from the list's display text through implicit conversion; text
-            ' that does not convert throws, the empty Catch absorbs it and no row is added.
+            ' that does not convert throws, the Catch shows it and no row is added.
             ftpfile.size = item.SubItems(1).Text
             ftpfile.date = item.SubItems(2).Text
 
@@ -576,7 +577,8 @@ Partial Public Class Main
                 End If
             End If
             AddRowsToGrid(ftpfile, FTPDirection.Down, "Manual", "In Queue")
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Error Occured During Reading Information of File/FOlder", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Me.Cursor = Cursors.Default
 

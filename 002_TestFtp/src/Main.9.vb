@@ -97,9 +97,8 @@ Partial Public Class Main
                             sourceInfo.name = dtgProgress.Rows(I).Cells(0).Value.ToString
                             tempValue = dtgProgress.Rows(I).Cells(5).Value.ToString
                             sourceInfo.localPath = tempValue
-                            ' The remote path is rebuilt from the folder now shown in the remote
-                            ' list (lvRemote.Tag) plus the row's name, not read from cell 6.
-                            sourceInfo.remotePath = lvRemote.Tag + "/" + sourceInfo.name
+                            ' The remote path is the row's own, from cell 6.
+                            sourceInfo.remotePath = dtgProgress.Rows(I).Cells(6).Value.ToString
                             sourceInfo.direction = FTPDirection.Down
                             ' Download rows record folder versus file in the row header cell. Size
                             ' comes from cell 3.
@@ -116,7 +115,8 @@ Partial Public Class Main
                                 queue.queuedItems.Add(sourceInfo)
                             End If
                             dtgProgress.Rows(I).Cells(12).Value = "Downloading"
-                        Catch
+                        Catch ex As Exception
+                            MessageBox.Show("Error Occured During Reading Information of File/FOlder", "SuncFTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                         Me.Cursor = Cursors.Default
                     End If
@@ -155,8 +155,8 @@ Partial Public Class Main
             Dim I As Integer
             Dim C As String
             ' Builds the dragged item's remote path and compares it with every grid row's remote
-            ' path (cell 6). On a match, the prompt is shown and the drag ends there, so no
-            ' FTPItem is created for an item already in the grid.
+            ' path (cell 6). On a match, the prompt is shown and, unless the user chooses Yes, the
+            ' drag ends there, so no FTPItem is created for an item already in the grid.
             For I = 0 To dtgProgress.Rows.Count - 1
                 C = ""
                 If item.SubItems(3).Text = "/" Then
@@ -166,9 +166,10 @@ Partial Public Class Main
                 End If
 
                 If C = dtgProgress.Rows(I).Cells(6).Value.ToString Then
-                    MessageBox.Show("This File is Already in Process!do You want to Continue", "Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
-                    Me.Cursor = Cursors.Default
-                    Exit Sub
+                    If MessageBox.Show("This File is Already in Process!do You want to Continue", "Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                 End If
             Next
 

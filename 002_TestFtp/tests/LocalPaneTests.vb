@@ -154,6 +154,20 @@ Public Class LocalPaneTests
     End Sub
 
     <Fact>
+    Public Sub DeleteDirShowsOneMessageForAFileItCannotDeleteDeepDown()
+        Dim kept As String = Path.Combine(root, "a", "b", "c", "kept.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(kept))
+        File.WriteAllText(kept, "k")
+        Process.Start("chattr", "+i " & kept).WaitForExit()
+        Try
+            Assert.False(TestFtp.GloBals.DeleteDir(Path.Combine(root, "a")))
+            Assert.Single(Dialogs)
+        Finally
+            Process.Start("chattr", "-i " & kept).WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RefreshFromMenuAndToolbar()
         File.WriteAllText(Path.Combine(root, "a.txt"), "a")
         Menu("mnuRefresh")

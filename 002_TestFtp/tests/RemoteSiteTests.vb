@@ -168,6 +168,9 @@ Public Class RemoteSiteTests
         TypeLabel(Remotes, "b.txt")
         Assert.Equal({"b.txt", "d", "n1r", "n2"}, Names)
 
+        ' Deletes run on a worker thread; the cursor is still set on the form's own.
+        Dim offThread As New List(Of Boolean)
+        AddHandler main.CursorChanged, Sub(s, e) offThread.Add(main.InvokeRequired)
         Pick(Remotes, "b.txt")
         RemoteMenu("MnuRemDel")
         PumpUntil(Function() Not Names.Contains("b.txt"))
@@ -180,6 +183,7 @@ Public Class RemoteSiteTests
         PumpUntil(Function() Not Names.Contains("n2"))
         Assert.Equal({"n1r"}, Directory.GetFileSystemEntries(dir).Select(Function(p) Path.GetFileName(p)))
         Assert.Equal({"n1r"}, Names)
+        Assert.DoesNotContain(True, offThread)
     End Sub
 
     <Fact>

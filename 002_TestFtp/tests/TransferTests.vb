@@ -181,10 +181,14 @@ Public Class TransferTests
     <Fact>
     Public Sub DownloadFolderByButtonAndFileByDrag()
         Open("downfolder", "rt/sub/x.bin", "y.bin")
+        ' The folder's size is written into its row from a worker thread.
+        Dim offThread As New List(Of Boolean)
+        AddHandler Grid.CellValueChanged, Sub(s, e) offThread.Add(Grid.InvokeRequired)
         Pick(RemoteList, "rt")
         Click(main, "btnDownload")
         Assert.Equal("rt Down Downloading", Row(0))
         PumpUntil(Function() Grid.Rows.Count = 0, 60000)
+        Assert.DoesNotContain(True, offThread)
         Assert.Equal(Bin(200000), File.ReadAllBytes(Path.Combine(local, "rt", "sub", "x.bin")))
         Pick(RemoteList, "y.bin")
         DragTo("lvRemote", "expLV")
@@ -228,7 +232,7 @@ Public Class TransferTests
 
     <Fact>
     Public Sub QueuedRowsWaitUntilProcessed()
-        Open("queue", "r.bin")
+        Open("queue", "r.bin", "sub/s.bin")
         MakeLocal("l.bin", 1000)
         Pick(LocalList, "l.bin")
         Click(main, "mnuAddToQueue")
@@ -236,6 +240,10 @@ Public Class TransferTests
         Click(main, "AddToQueueRem")
         Pump(1500)
         Assert.Equal({"l.bin Up In Queue", "r.bin Down In Queue"}, {Row(0), Row(1)})
+        ' Browsing elsewhere before processing leaves each row's own paths in use.
+        Pick(RemoteList, "sub")
+        CallOn(main, "lvRemote_DoubleClick", Nothing, EventArgs.Empty)
+        PumpUntil(Function() CStr(RemoteList.Tag) = "/" & rdir & "/sub")
         OnRow(0, "mnuProcess")
         Assert.Equal({"l.bin Up Uploading", "r.bin Down Downloading"}, {Row(0), Row(1)})
         PumpUntil(Function() Grid.Rows.Count = 0, 60000)
@@ -262,6 +270,30 @@ Public Class TransferTests
         PumpUntil(Function() Grid.Rows.Count = 0, 60000)
         Assert.Equal(sent, File.ReadAllBytes(Path.Combine(FtpRoot, rdir, "p.bin")))
         Assert.Equal("Up COMPLETE", LogOf("p.bin"))
+    End Sub
+
+    <Fact>
+    Public Sub QueuePausePausesARunningTransferAndDropsAFinishedOne()
+        Open("qpause")
+        MakeLocal("f.bin")
+        Dim sent As Byte() = MakeLocal("p.bin")
+        Pick(LocalList, "f.bin")
+        Click(main, "mnuUpload")
+        Running(0)
+        Dim finished As myFtp.FTPItem = CType(main.queue.transferringItems(0), myFtp.FTPItem)
+        PumpUntil(Function() finished.ThreadState = Threading.ThreadState.Stopped, 60000)
+        Pick(LocalList, "p.bin")
+        Click(main, "mnuUpload")
+        Running(0)
+        Dim item As myFtp.FTPItem = CType(main.queue.transferringItems(0), myFtp.FTPItem)
+        main.queue.PausedItem.AddRange({finished, item})
+        Dim pausing As New Threading.Thread(AddressOf main.queue.Pause) With {.IsBackground = True}
+        pausing.Start()
+        Assert.True(pausing.Join(5000), "Pause did not return")
+        Assert.Equal("pause", item.currentstatus)
+        item.Resume()
+        PumpUntil(Function() Grid.Rows.Count = 0, 60000)
+        Assert.Equal(sent, File.ReadAllBytes(Path.Combine(FtpRoot, rdir, "p.bin")))
     End Sub
 
     <Fact>
