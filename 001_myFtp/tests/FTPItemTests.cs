@@ -40,7 +40,9 @@ public class FTPItemTests : IDisposable
         item.password = Pass;
         item.delegateUpdateStatus = (i, bytes, status) =>
         {
-            lock (events) events.Add(status + " " + bytes);
+            // Added in a finally block, which Abort and KIll cannot cut off halfway through Add.
+            try { }
+            finally { lock (events) events.Add(status + " " + bytes); }
             if (status == FTPStatus.TRANSFERRING) started.Set();
             if (status != FTPStatus.TRANSFERRING) finished.Set();
         };
