@@ -1348,16 +1348,16 @@ namespace myFtp
             {
                 string temp = "";
                 currentstatus = "abort";
-                // Shutting down the data socket first ends the transfer on the server side, and
+                // The worker is stopped before the control connection is read or written, so it
+                // cannot read or write on it at the same time.
+                thread.Abort();
+                // Shutting down the data socket then ends the transfer on the server side, and
                 // the reply read next takes up the server's answer to that broken transfer.
                 if (data != null)
                 {
                     data.Shutdown(SocketShutdown.Both);
                     temp = control.ReadReply();
                 }
-                // The worker is stopped before more commands are sent, so it cannot read or write
-                // on the control connection at the same time.
-                thread.Abort();
                 if (control != null)
                 {
                     try

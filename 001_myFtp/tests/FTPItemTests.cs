@@ -287,6 +287,23 @@ public class FTPItemTests : IDisposable
     }
 
     [Fact]
+    public void AbortDuringADownloadReportsNoCompleteAndQuits()
+    {
+        File.WriteAllText(Path.Combine(Root, name, "long.txt"), string.Concat(Enumerable.Repeat(new string('x', 98) + "\n", 100000)));
+        FTPItem down = NewItem();
+        down.localPath = local + "\\long.txt";
+        down.remotePath = "/" + name + "/long.txt";
+        down.GetRemoteFile();
+        Assert.True(started.WaitOne(20000));
+        down.Abort();
+        Thread.Sleep(1000);
+        Assert.True((down.ThreadState() & (ThreadState.Stopped | ThreadState.Aborted)) != 0);
+        Assert.DoesNotContain(events, e => e.StartsWith("COMPLETE"));
+        // QUIT got its own answer: no reply on the control connection went to the worker instead.
+        Assert.Equal("221", down.LastValidReply.ReplyCode);
+    }
+
+    [Fact]
     public void ResumeFtpFileDownloadContinuesAPartialFile()
     {
         byte[] content = BinaryContent(10000);
