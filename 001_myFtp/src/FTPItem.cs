@@ -1352,11 +1352,19 @@ namespace myFtp
                 // cannot read or write on it at the same time.
                 thread.Abort();
                 // Shutting down the data socket then ends the transfer on the server side, and
-                // the reply read next takes up the server's answer to that broken transfer.
+                // the reply read next takes up the server's answer to that broken transfer. A
+                // socket that cannot be shut down (already closed, or listening in ACTIVE mode)
+                // leaves any such reply to ABOR.
                 if (data != null)
                 {
-                    data.Shutdown(SocketShutdown.Both);
-                    temp = control.ReadReply();
+                    try
+                    {
+                        data.Shutdown(SocketShutdown.Both);
+                        temp = control.ReadReply();
+                    }
+                    catch (Exception e)
+                    {
+                    }
                 }
                 if (control != null)
                 {

@@ -241,11 +241,12 @@ public class FTPItemTests : IDisposable
         Assert.Equal(content, File.ReadAllBytes(Path.Combine(local, "copy", "top.bin")));
     }
 
-    FTPItem StartLargeUpload()
+    FTPItem StartLargeUpload(FTPConnectMode mode = FTPConnectMode.PASV)
     {
         File.WriteAllBytes(Path.Combine(local, "big.bin"), new byte[60000000]);
         FTPItem up = NewItem();
         up.TransferType = FTPTransferType.BINARY;
+        up.ConnectMode = mode;
         up.localPath = local + "\\big.bin";
         up.remotePath = "/" + name + "/big.bin";
         up.PutRemoteFile();
@@ -277,13 +278,16 @@ public class FTPItemTests : IDisposable
         Assert.True((up.ThreadState() & (ThreadState.Stopped | ThreadState.Aborted)) != 0);
         Assert.DoesNotContain(events, e => e.StartsWith("COMPLETE"));
 
+        // In ACTIVE mode the data field is the listening socket, which cannot be shut down.
         events.Clear();
         started.Reset();
-        FTPItem up2 = StartLargeUpload();
+        FTPItem up2 = StartLargeUpload(FTPConnectMode.ACTIVE);
         up2.Abort();
         Thread.Sleep(1000);
         Assert.True((up2.ThreadState() & (ThreadState.Stopped | ThreadState.Aborted)) != 0);
         Assert.DoesNotContain(events, e => e.StartsWith("COMPLETE"));
+        // ABOR was sent and answered, so the session was closed.
+        Assert.Contains(up2.LastValidReply.ReplyCode, new[] { "225", "226", "426" });
     }
 
     [Fact]
