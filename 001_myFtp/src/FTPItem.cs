@@ -1325,10 +1325,12 @@ namespace myFtp
             catch (Exception)
             {
                 // After a failed first abort, the thread is resumed and then aborted, so a paused
-                // job can still be killed. The control session is not closed here.
+                // job can still be killed.
                 thread.Resume();
                 thread.Abort();
             }
+            // The aborted worker never reaches its own Quit, so this thread closes the session.
+            t.Start();
         }
         public void Resume()
         {
