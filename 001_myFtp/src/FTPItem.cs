@@ -534,9 +534,10 @@ namespace myFtp
 		// localPath (локальный файл) и одинакового размера.
 		private void PutBinary(string localPath, string remoteFile, long fileSize, bool append)
 		{
-			// Closed by the BufferedStream that wraps it in the overload below.
-			Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read);
-			PutBinary(srcStream,  remoteFile, fileSize, append);
+			// Closed by the BufferedStream that wraps it in the overload below, or at the end of the
+			// using block if STOR or the data socket fails before that.
+			using (Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read))
+				PutBinary(srcStream,  remoteFile, fileSize, append);
         }
 
 
