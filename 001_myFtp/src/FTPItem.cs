@@ -825,9 +825,10 @@ namespace myFtp
         // Acquire a file from the FTP server to a localPath in ASCII
 		private void GetASCII(string localPath, string remoteFile, long fileSize)
 		{
-			// FileMode.Create overwrites any existing local file.
-			Stream destStream = new FileStream(localPath, FileMode.Create, FileAccess.Write);
-			GetASCII(destStream, remoteFile, fileSize);
+			// FileMode.Create overwrites any existing local file. The using block closes it if RETR
+			// fails.
+			using (Stream destStream = new FileStream(localPath, FileMode.Create, FileAccess.Write))
+				GetASCII(destStream, remoteFile, fileSize);
 		}
 		
 		
