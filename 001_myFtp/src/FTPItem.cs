@@ -893,9 +893,10 @@ namespace myFtp
 		// в двоичный. 
 		private void GetBinary(string localPath, string remoteFile, long expectedSize)
 		{
-			Stream destStream = new FileStream(localPath, FileMode.Create,FileAccess.Write);
-            // The field size is passed on, not expectedSize.
-            GetBinary(destStream, remoteFile, size);
+			// The using block closes the file if RETR fails.
+			using (Stream destStream = new FileStream(localPath, FileMode.Create,FileAccess.Write))
+                // The field size is passed on, not expectedSize.
+                GetBinary(destStream, remoteFile, size);
 		}
 		
 		
