@@ -484,9 +484,10 @@ namespace myFtp
 		// из-за кодирования.
 		private void PutASCII(string localPath, string remoteFile, long fileSize, bool append)
 		{
-			// The file stream is closed later when the StreamReader wrapping it is closed.
-			Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read);
-			PutASCII(srcStream,  remoteFile, fileSize, append);			
+			// The file stream is closed when the StreamReader wrapping it is closed, or at the end
+			// of the using block if the upload fails before that.
+			using (Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read))
+				PutASCII(srcStream,  remoteFile, fileSize, append);			
 		}
 		
 		
@@ -509,21 +510,26 @@ namespace myFtp
 			// gets one even if the file lacked it. Example: the 3-byte file "a", LF, "b" goes out
 			// as 6 bytes: "a", CRLF, "b", CRLF.
 			long bytecount = 0;
-			while((line = sr.ReadLine())!=null){
-				dataWriter.Write(line, 0,line.Length);
-				dataWriter.Write("\r\n", 0, "\r\n".Length);
-				bytecount += line.Length + 2;
-				this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
+			try
+			{
+				while((line = sr.ReadLine())!=null){
+					dataWriter.Write(line, 0,line.Length);
+					dataWriter.Write("\r\n", 0, "\r\n".Length);
+					bytecount += line.Length + 2;
+					this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
+				}
+				this.delegateUpdateStatus(this, bytecount, FTPStatus.COMPLETE);
 			}
-			this.delegateUpdateStatus(this, bytecount, FTPStatus.COMPLETE);
-			
-			//Закрыть потоки
-			sr.Close();
-			// Flushing and closing the writer also closes the NetworkStream and its socket, which
-			// tells the server the upload is over. Without this, the ValidateTransfer call in Put
-			// would wait for a reply the server has not sent.
-			dataWriter.Flush();
-			dataWriter.Close();
+			finally
+			{
+				//Закрыть потоки
+				sr.Close();
+				// Flushing and closing the writer also closes the NetworkStream and its socket, which
+				// tells the server the upload is over. Without this, the ValidateTransfer call in Put
+				// would wait for a reply the server has not sent.
+				dataWriter.Flush();
+				dataWriter.Close();
+			}
 		}
 		
 		
