@@ -434,20 +434,24 @@ namespace myFtp
             }
 
             // Copies in 1024-byte chunks until Read returns 0, which marks the end of the response
-            // stream.
-            WebResponse ftpResponse = ftpRequest.GetResponse();
-            Stream ftpStream = ftpResponse.GetResponseStream();
-            byte[] buffer = new byte[1024];
-            int numBytesRead = ftpStream.Read(buffer, 0, 1024);
-
-            while (numBytesRead != 0)
+            // stream. The using blocks close the local file and the response also when the request
+            // or a read fails.
+            using (localFileStream)
+            using (WebResponse ftpResponse = ftpRequest.GetResponse())
             {
-                localFileStream.Write(buffer, 0, numBytesRead);
-                numBytesRead = ftpStream.Read(buffer, 0, 1024);
-            }
+                Stream ftpStream = ftpResponse.GetResponseStream();
+                byte[] buffer = new byte[1024];
+                int numBytesRead = ftpStream.Read(buffer, 0, 1024);
 
-            localFileStream.Close();
-            ftpStream.Close();
+                while (numBytesRead != 0)
+                {
+                    localFileStream.Write(buffer, 0, numBytesRead);
+                    numBytesRead = ftpStream.Read(buffer, 0, 1024);
+                }
+
+                localFileStream.Close();
+                ftpStream.Close();
+            }
         }
 
 
