@@ -935,10 +935,10 @@ namespace myFtp
 				bytecount += count;
                 ts = DateTime.Now - st;
 
-                // Progress is reported only when the millisecond part of the elapsed span is above
-                // 850, and the clock then restarts. So not every block leads to a callback, but
-                // COMPLETE always carries the final count.
-                if (ts.Milliseconds > 850)
+                // Progress is reported only when more than 850 milliseconds have passed since the
+                // last report, and the clock then restarts. So not every block leads to a callback,
+                // but COMPLETE always carries the final count.
+                if (ts.TotalMilliseconds > 850)
                 {
                     this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
                     st = DateTime.Now;
