@@ -434,20 +434,24 @@ namespace myFtp
             }
 
             // Copies in 1024-byte chunks until Read returns 0, which marks the end of the response
-            // stream.
-            WebResponse ftpResponse = ftpRequest.GetResponse();
-            Stream ftpStream = ftpResponse.GetResponseStream();
-            byte[] buffer = new byte[1024];
-            int numBytesRead = ftpStream.Read(buffer, 0, 1024);
-
-            while (numBytesRead != 0)
+            // stream. The using blocks close the local file and the response also when the request
+            // or a read fails.
+            using (localFileStream)
+            using (WebResponse ftpResponse = ftpRequest.GetResponse())
             {
-                localFileStream.Write(buffer, 0, numBytesRead);
-                numBytesRead = ftpStream.Read(buffer, 0, 1024);
-            }
+                Stream ftpStream = ftpResponse.GetResponseStream();
+                byte[] buffer = new byte[1024];
+                int numBytesRead = ftpStream.Read(buffer, 0, 1024);
 
-            localFileStream.Close();
-            ftpStream.Close();
+                while (numBytesRead != 0)
+                {
+                    localFileStream.Write(buffer, 0, numBytesRead);
+                    numBytesRead = ftpStream.Read(buffer, 0, 1024);
+                }
+
+                localFileStream.Close();
+                ftpStream.Close();
+            }
         }
 
 
@@ -484,9 +488,10 @@ namespace myFtp
 		// из-за кодирования.
 		private void PutASCII(string localPath, string remoteFile, long fileSize, bool append)
 		{
-			// The file stream is closed later when the StreamReader wrapping it is closed.
-			Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read);
-			PutASCII(srcStream,  remoteFile, fileSize, append);			
+			// The file stream is closed when the StreamReader wrapping it is closed, or at the end
+			// of the using block if the upload fails before that.
+			using (Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read))
+				PutASCII(srcStream,  remoteFile, fileSize, append);			
 		}
 		
 		
@@ -509,21 +514,26 @@ namespace myFtp
 			// gets one even if the file lacked it. Example: the 3-byte file "a", LF, "b" goes out
 			// as 6 bytes: "a", CRLF, "b", CRLF.
 			long bytecount = 0;
-			while((line = sr.ReadLine())!=null){
-				dataWriter.Write(line, 0,line.Length);
-				dataWriter.Write("\r\n", 0, "\r\n".Length);
-				bytecount += line.Length + 2;
-				this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
+			try
+			{
+				while((line = sr.ReadLine())!=null){
+					dataWriter.Write(line, 0,line.Length);
+					dataWriter.Write("\r\n", 0, "\r\n".Length);
+					bytecount += line.Length + 2;
+					this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
+				}
+				this.delegateUpdateStatus(this, bytecount, FTPStatus.COMPLETE);
 			}
-			this.delegateUpdateStatus(this, bytecount, FTPStatus.COMPLETE);
-			
-			//Закрыть потоки
-			sr.Close();
-			// Flushing and closing the writer also closes the NetworkStream and its socket, which
-			// tells the server the upload is over. Without this, the ValidateTransfer call in Put
-			// would wait for a reply the server has not sent.
-			dataWriter.Flush();
-			dataWriter.Close();
+			finally
+			{
+				//Закрыть потоки
+				sr.Close();
+				// Flushing and closing the writer also closes the NetworkStream and its socket, which
+				// tells the server the upload is over. Without this, the ValidateTransfer call in Put
+				// would wait for a reply the server has not sent.
+				dataWriter.Flush();
+				dataWriter.Close();
+			}
 		}
 		
 		
@@ -534,9 +544,10 @@ namespace myFtp
 		// localPath (локальный файл) и одинакового размера.
 		private void PutBinary(string localPath, string remoteFile, long fileSize, bool append)
 		{
-			// Closed by the BufferedStream that wraps it in the overload below.
-			Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read);
-			PutBinary(srcStream,  remoteFile, fileSize, append);
+			// Closed by the BufferedStream that wraps it in the overload below, or at the end of the
+			// using block if STOR or the data socket fails before that.
+			using (Stream srcStream   = new FileStream(localPath, FileMode.Open, FileAccess.Read))
+				PutBinary(srcStream,  remoteFile, fileSize, append);
         }
 
 
@@ -824,9 +835,10 @@ namespace myFtp
         // Acquire a file from the FTP server to a localPath in ASCII
 		private void GetASCII(string localPath, string remoteFile, long fileSize)
 		{
-			// FileMode.Create overwrites any existing local file.
-			Stream destStream = new FileStream(localPath, FileMode.Create, FileAccess.Write);
-			GetASCII(destStream, remoteFile, fileSize);
+			// FileMode.Create overwrites any existing local file. The using block closes it if RETR
+			// fails.
+			using (Stream destStream = new FileStream(localPath, FileMode.Create, FileAccess.Write))
+				GetASCII(destStream, remoteFile, fileSize);
 		}
 		
 		
@@ -891,9 +903,10 @@ namespace myFtp
 		// в двоичный. 
 		private void GetBinary(string localPath, string remoteFile, long expectedSize)
 		{
-			Stream destStream = new FileStream(localPath, FileMode.Create,FileAccess.Write);
-            // The field size is passed on, not expectedSize.
-            GetBinary(destStream, remoteFile, size);
+			// The using block closes the file if RETR fails.
+			using (Stream destStream = new FileStream(localPath, FileMode.Create,FileAccess.Write))
+                // The field size is passed on, not expectedSize.
+                GetBinary(destStream, remoteFile, size);
 		}
 		
 		
@@ -922,10 +935,10 @@ namespace myFtp
 				bytecount += count;
                 ts = DateTime.Now - st;
 
-                // Progress is reported only when the millisecond part of the elapsed span is above
-                // 850, and the clock then restarts. So not every block leads to a callback, but
-                // COMPLETE always carries the final count.
-                if (ts.Milliseconds > 850)
+                // Progress is reported only when more than 850 milliseconds have passed since the
+                // last report, and the clock then restarts. So not every block leads to a callback,
+                // but COMPLETE always carries the final count.
+                if (ts.TotalMilliseconds > 850)
                 {
                     this.delegateUpdateStatus(this, bytecount, FTPStatus.TRANSFERRING);
                     st = DateTime.Now;
@@ -1325,10 +1338,12 @@ namespace myFtp
             catch (Exception)
             {
                 // After a failed first abort, the thread is resumed and then aborted, so a paused
-                // job can still be killed. The control session is not closed here.
+                // job can still be killed.
                 thread.Resume();
                 thread.Abort();
             }
+            // The aborted worker never reaches its own Quit, so this thread closes the session.
+            t.Start();
         }
         public void Resume()
         {
@@ -1348,16 +1363,24 @@ namespace myFtp
             {
                 string temp = "";
                 currentstatus = "abort";
-                // Shutting down the data socket first ends the transfer on the server side, and
-                // the reply read next takes up the server's answer to that broken transfer.
+                // The worker is stopped before the control connection is read or written, so it
+                // cannot read or write on it at the same time.
+                thread.Abort();
+                // Shutting down the data socket then ends the transfer on the server side, and
+                // the reply read next takes up the server's answer to that broken transfer. A
+                // socket that cannot be shut down (already closed, or listening in ACTIVE mode)
+                // leaves any such reply to ABOR.
                 if (data != null)
                 {
-                    data.Shutdown(SocketShutdown.Both);
-                    temp = control.ReadReply();
+                    try
+                    {
+                        data.Shutdown(SocketShutdown.Both);
+                        temp = control.ReadReply();
+                    }
+                    catch (Exception e)
+                    {
+                    }
                 }
-                // The worker is stopped before more commands are sent, so it cannot read or write
-                // on the control connection at the same time.
-                thread.Abort();
                 if (control != null)
                 {
                     try

@@ -40,7 +40,9 @@ public class FTPItemTests : IDisposable
         item.password = Pass;
         item.delegateUpdateStatus = (i, bytes, status) =>
         {
-            lock (events) events.Add(status + " " + bytes);
+            // Added in a finally block, which Abort and KIll cannot cut off halfway through Add.
+            try { }
+            finally { lock (events) events.Add(status + " " + bytes); }
             if (status == FTPStatus.TRANSFERRING) started.Set();
             if (status != FTPStatus.TRANSFERRING) finished.Set();
         };
@@ -239,11 +241,12 @@ public class FTPItemTests : IDisposable
         Assert.Equal(content, File.ReadAllBytes(Path.Combine(local, "copy", "top.bin")));
     }
 
-    FTPItem StartLargeUpload()
+    FTPItem StartLargeUpload(FTPConnectMode mode = FTPConnectMode.PASV)
     {
         File.WriteAllBytes(Path.Combine(local, "big.bin"), new byte[60000000]);
         FTPItem up = NewItem();
         up.TransferType = FTPTransferType.BINARY;
+        up.ConnectMode = mode;
         up.localPath = local + "\\big.bin";
         up.remotePath = "/" + name + "/big.bin";
         up.PutRemoteFile();
@@ -275,13 +278,33 @@ public class FTPItemTests : IDisposable
         Assert.True((up.ThreadState() & (ThreadState.Stopped | ThreadState.Aborted)) != 0);
         Assert.DoesNotContain(events, e => e.StartsWith("COMPLETE"));
 
+        // In ACTIVE mode the data field is the listening socket, which cannot be shut down.
         events.Clear();
         started.Reset();
-        FTPItem up2 = StartLargeUpload();
+        FTPItem up2 = StartLargeUpload(FTPConnectMode.ACTIVE);
         up2.Abort();
         Thread.Sleep(1000);
         Assert.True((up2.ThreadState() & (ThreadState.Stopped | ThreadState.Aborted)) != 0);
         Assert.DoesNotContain(events, e => e.StartsWith("COMPLETE"));
+        // ABOR was sent and answered, so the session was closed.
+        Assert.Contains(up2.LastValidReply.ReplyCode, new[] { "225", "226", "426" });
+    }
+
+    [Fact]
+    public void AbortDuringADownloadReportsNoCompleteAndQuits()
+    {
+        File.WriteAllText(Path.Combine(Root, name, "long.txt"), string.Concat(Enumerable.Repeat(new string('x', 98) + "\n", 100000)));
+        FTPItem down = NewItem();
+        down.localPath = local + "\\long.txt";
+        down.remotePath = "/" + name + "/long.txt";
+        down.GetRemoteFile();
+        Assert.True(started.WaitOne(20000));
+        down.Abort();
+        Thread.Sleep(1000);
+        Assert.True((down.ThreadState() & (ThreadState.Stopped | ThreadState.Aborted)) != 0);
+        Assert.DoesNotContain(events, e => e.StartsWith("COMPLETE"));
+        // QUIT got its own answer: no reply on the control connection went to the worker instead.
+        Assert.Equal("221", down.LastValidReply.ReplyCode);
     }
 
     [Fact]
