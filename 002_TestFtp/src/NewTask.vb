@@ -366,6 +366,11 @@ Public Class NewTask
         dtpTime.Value = Date.Now
     End Sub
 
+    Private Sub dtpTime_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpTime.Enter
+        ' The time picker keeps the current time only until the user goes to it to pick a time.
+        Timer1.Enabled = False
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' frmFtpExplorer needs a site name to open, so without a selected connection nothing
         ' happens.

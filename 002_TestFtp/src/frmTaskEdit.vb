@@ -125,6 +125,8 @@ Public Class frmTaskEdit
                 Me.dtpSelDate.Value = CDate(ds.Tables(0).Rows(0).Item(9).ToString)
             End If
             Me.dtpTime.Value = Date.Parse(ds.Tables(0).Rows(0).Item(10).ToString)
+            ' The saved time stays: Timer1 keeps only a new task's default time current.
+            Timer1.Enabled = False
             ' A value other than "U" or "D" leaves both direction buttons unchecked, and
             ' btnSave_Click then saves the task as an upload.
             If ds.Tables(0).Rows(0).Item(11).ToString = "U" Then
@@ -459,11 +461,16 @@ Public Class frmTaskEdit
 
     ''' <summary>
     ''' After the aligned first tick the interval goes back to a full minute, and each tick sets the
-    ''' time picker to the current time.
+    ''' time picker to the current time, until a saved time is loaded or the user goes to the picker.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Timer1.Interval = 60000
         Me.dtpTime.Value = Date.Now
+    End Sub
+
+    Private Sub dtpTime_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpTime.Enter
+        ' The time picker keeps the current time only until the user goes to it to pick a time.
+        Timer1.Enabled = False
     End Sub
 
     ''' <summary>

@@ -88,6 +88,8 @@ Public Class SchedulerTests
         Answer = DialogResult.Yes
         Dim loaded As String = ""
         OnForm("frmTaskEdit", Sub(f)
+                                  CType(Ctl(f, "Timer1"), Timer).Interval = 1 ' the next minute comes before the user saves
+                                  Pump(200)
                                   loaded = Ctl(f, "txtTaskName").Text & " " & Ctl(f, "cmbSiteName").Text & " " & CType(Ctl(f, "dtpTime"), DateTimePicker).Value.ToString("H:mm") & " " & Ctl(f, "radDaily").Checked
                                   Ctl(f, "txtTaskName").Text = "t1b"
                                   Ctl(f, "radSelDay").Checked = True
@@ -181,7 +183,10 @@ Public Class SchedulerTests
         Ctl(f, radio).Checked = True
         If picker <> "" Then Ctl(f, picker).SelectedIndex = index
         Ctl(f, "dtpSelDate").Value = Date.Today.AddDays(10)
+        CallOn(Ctl(f, "dtpTime"), "OnEnter", EventArgs.Empty) ' the user goes to the time picker and picks 0:00
         Ctl(f, "dtpTime").Value = Date.Today
+        CType(Ctl(f, "Timer1"), Timer).Interval = 1 ' the next minute comes before the user saves
+        Pump(200)
         Click(f, "btnSave")
         Assert.Equal({"Successfully Inserted"}, Dialogs)
         Assert.Equal(mode & " " & CStr(first) & " 0:00 U N", Column("n1", "Mode || ' ' || SelectedDate || ' ' || Time || ' ' || type || ' ' || shut"))
