@@ -199,9 +199,9 @@ Public Class NewTask
             SelectedDay = cmbDay.Text
         ElseIf radSelDate.Checked = True Then
             Mode = "SelDate"
-            ' The save is refused only when the date is before today and the time is not later
-            ' than now; any other combination keeps the chosen date.
-            If dtpSelDate.Value.Date < Date.Now.Date And dtpTime.Value.TimeOfDay <= Date.Now.TimeOfDay Then
+            ' The save is refused when the chosen date and time are not later than now;
+            ' otherwise the chosen date is kept.
+            If dtpSelDate.Value.Date.Add(dtpTime.Value.TimeOfDay) <= Date.Now Then
                 MessageBox.Show("Plese Select Valid Date and Time", "SyncQuick FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             Else

@@ -295,7 +295,7 @@ Public Class frmTaskEdit
 
         ElseIf radSelDate.Checked = True Then
             IndaySet = "SelDate"
-            If Me.dtpSelDate.Value.Date < System.DateTime.Now.Date And Me.dtpTime.Value.TimeOfDay <= System.DateTime.Now.TimeOfDay Then
+            If Me.dtpSelDate.Value.Date.Add(Me.dtpTime.Value.TimeOfDay) <= System.DateTime.Now Then
                 MessageBox.Show("Plese Select Valid Date and Time", "SyncQuick FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If

@@ -92,6 +92,10 @@ Public Class SchedulerTests
                                   Pump(200)
                                   loaded = Ctl(f, "txtTaskName").Text & " " & Ctl(f, "cmbSiteName").Text & " " & CType(Ctl(f, "dtpTime"), DateTimePicker).Value.ToString("H:mm") & " " & Ctl(f, "radDaily").Checked
                                   Ctl(f, "txtTaskName").Text = "t1b"
+                                  Ctl(f, "radSelDate").Checked = True
+                                  Ctl(f, "dtpSelDate").Value = Date.Today
+                                  Ctl(f, "dtpTime").Value = Date.Today
+                                  Click(f, "btnSave")
                                   Ctl(f, "radSelDay").Checked = True
                                   Click(f, "btnSave")
                               End Sub)
@@ -113,7 +117,7 @@ Public Class SchedulerTests
                                       End Sub)
         Click(s, "btnViewLog")
         Assert.Equal({"a.txt"}, logged)
-        Assert.Equal({"Schedular", "NewTask", "Successfully Inserted", " Are Sure Want to Edit This Task t1", "frmTaskEdit", "Successfully Inserted",
+        Assert.Equal({"Schedular", "NewTask", "Successfully Inserted", " Are Sure Want to Edit This Task t1", "frmTaskEdit", "Plese Select Valid Date and Time", "Successfully Inserted",
                       " Are Sure Want to Delete This Task t2", "Successfully Deleted", "frmViewScheduledTak"}, Dialogs)
 
         Dim list As ListView = Ctl(s, "lstTask")
