@@ -168,12 +168,12 @@ Public Class NewTask
                 Exit Sub
             End If
             ' When the chosen day has already passed this month, the date is that day in the
-            ' following month; otherwise the date stays in this month, so today the 10th with 25
-            ' chosen gives +15 days.
+            ' following month (its last day when that month is shorter); otherwise the date stays
+            ' in this month, so today the 10th with 25 chosen gives +15 days.
             If Date.Now.Date.Day > Val(cmbMonthly.Text) Then
                 Dim T1 As Date
                 Try
-                    T1 = New Date(Date.Now.Year, Date.Now.Month, 1).AddMonths(1).AddDays(Val(cmbMonthly.Text) - 1)
+                    T1 = New Date(Date.Now.Year, Date.Now.Month, 1).AddDays(Val(cmbMonthly.Text) - 1).AddMonths(1)
                 Catch ex As Exception
 
                 End Try

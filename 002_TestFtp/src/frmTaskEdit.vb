@@ -266,9 +266,9 @@ Public Class frmTaskEdit
             End If
             ' The month-day text is converted to a number for the comparison. On the 10th with day
             ' 15 chosen, the run is 15 - 10 = 5 days ahead; on the 20th with day 5 chosen, it is
-            ' 30 days ahead.
+            ' the 5th of next month (its last day when that month is shorter).
             If System.DateTime.Now.Date.Day > Me.cmbMonthly.Text Then
-                Dim xdate As Date = System.DateTime.Now.Date.AddDays(30)
+                Dim xdate As Date = System.DateTime.Now.Date.AddDays(CInt(Me.cmbMonthly.Text) - System.DateTime.Now.Date.Day).AddMonths(1)
                 nextrun = xdate.Date
             Else
                 Dim xdate As Date = System.DateTime.Now.Date.AddDays(CInt(Me.cmbMonthly.Text) - System.DateTime.Now.Date.Day)

@@ -96,14 +96,15 @@ Public Class SchedulerTests
                                   Ctl(f, "dtpSelDate").Value = Date.Today
                                   Ctl(f, "dtpTime").Value = Date.Today
                                   Click(f, "btnSave")
-                                  Ctl(f, "radSelDay").Checked = True
+                                  Ctl(f, "radMonthly").Checked = True
                                   Click(f, "btnSave")
                               End Sub)
         CType(Ctl(s, "lstTask"), ListView).Items(0).Selected = True
         Click(s, "btnEdittask")
         Assert.Equal("t1 conn 9:05 True", loaded)
         Assert.Equal({"t1b", "t2"}, Tasks(s))
-        Assert.Equal("1 SelDay", Column("t1b", "id || ' ' || Mode"))
+        Dim today As Date = Date.Today
+        Assert.Equal("1 Month " & CStr(If(today.Day > 1, New Date(today.Year, today.Month, 1).AddMonths(1), today)) & " 0:00", Column("t1b", "id || ' ' || Mode || ' ' || SelectedDate || ' ' || Time"))
 
         CType(Ctl(s, "lstTask"), ListView).Items(1).Selected = True
         Click(s, "btnDelTask")
