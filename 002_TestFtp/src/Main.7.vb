@@ -454,8 +454,9 @@ Partial Public Class Main
     ''' hour and minute, and starts every task that matches.
     ''' </summary>
     Private Sub tmrSchedule_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrSchedule.Tick
-        ''SET THE TIMMER INTERVAL IF NOT SET AUTOMATICALLY
-        tmrSchedule.Interval = 60000
+        ' Aligns every tick to the next whole minute, as Load does for the first, so that the ticks
+        ' cannot drift past a minute.
+        tmrSchedule.Interval = (60 - DateTime.Now.Second) * 1000
 
 
         If dsSchedule.Tables(0).Rows.Count > 0 Then

@@ -306,7 +306,11 @@ Public Class SchedulerTests
             Task(Sql("select count(*) + 1 from Schedular"), m, m, CStr(Date.Today), time, site:="elsewhere")
         Next
         Open()
+        If Now.Second = 0 Then Threading.Thread.Sleep(1000)
+        Dim at As Date = Now
         Tick()
+        ' The next tick comes at the start of the next minute, so the ticks cannot drift past one.
+        Assert.InRange(CType(Ctl(main, "tmrSchedule"), Timer).Interval, (59 - at.Second) * 1000, (60 - at.Second) * 1000)
         Dim today As Date = Date.Today
         Assert.Equal({today.AddDays(1), today.AddDays(7), today.AddMonths(1), today.AddDays(3), today}.Select(Function(d) CStr(d)),
                      {"Daily", "Week", "Month", "SelDay", "SelDate"}.Select(Function(m) Column(m, "SelectedDate")))
