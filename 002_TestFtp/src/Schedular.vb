@@ -137,7 +137,7 @@ Public Class Schedular
     ''' <summary>
     ''' ExecuteScalar returns the first column of the first row, so if several active rows share the
     ''' name, the id of the first one returned is used. No row (Nothing) or a null id (DBNull) both
-    ''' map to 0. The connection is opened here if it is closed, but it is not closed again.
+    ''' map to 0. The connection is opened here if it is closed, and closed again after the query.
     ''' </summary>
     Friend Shared Function GetSlNo(ByVal TaskName As String) As Integer
         Dim cm As New SQLiteCommand
@@ -147,6 +147,7 @@ Public Class Schedular
         cm.Parameters.AddWithValue("@TaskName", TaskName)
         If cn.State = ConnectionState.Closed Then cn.Open()
         Dim val As Object = cm.ExecuteScalar
+        If cn.State = ConnectionState.Open Then cn.Close()
         If val Is DBNull.Value Then Return 0
         If val Is Nothing Then Return 0
         Return CInt(val)
