@@ -125,10 +125,10 @@ Partial Public Class Main
                     End If
                 Next
 
-                ' The name clash check only looks at the names now listed in lvRemote, which is
-                ' whatever remote folder is on display.
-                For i = 0 To lvRemote.Items.Count - 1
-                    If (lvRemote.Items(i).Text.ToString = name) Then
+                ' The name clash check looks at the names the server lists in the scheduled
+                ' remote folder.
+                For Each entry As FTPfileInfo In New FTPclient(host, user, password).ListDirectoryDetail(RemotePath)
+                    If (entry.Filename = name) Then
                         tx = "Do you want to overwrite ?"
                         ' Yes adds the grid row and queues the item; No ends the run without
                         ' queueing anything.
@@ -180,12 +180,13 @@ Partial Public Class Main
                 item = lvRemote.FocusedItem
 
                 For i = 0 To dtgProgress.Rows.Count - 1
-                    ' Column 6 holds remote paths; on a match the method returns without queueing
-                    ' once the dialog closes, whichever button is chosen.
+                    ' Column 6 holds remote paths; on a match the user is asked, and No returns
+                    ' without queueing.
                     If (RemotePath = dtgProgress.Rows.Item(i).Cells(6).Value.ToString()) Then
-                        MessageBox.Show("This File is Already in Process!do You want to Continue", "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
-                        Me.Cursor = Cursors.Default
-                        Exit Sub
+                        If MessageBox.Show("This File is Already in Process!do You want to Continue", "Prominent Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
+                            Me.Cursor = Cursors.Default
+                            Exit Sub
+                        End If
                     End If
                 Next
                 Dim FTPI As New FTPItem(host, port)
@@ -244,6 +245,7 @@ Partial Public Class Main
                 End If
 
             Catch ex As Exception
+                MessageBox.Show("Error Occured During Reading Information of File/FOlder", "SuncFTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
