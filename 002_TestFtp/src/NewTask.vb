@@ -168,12 +168,12 @@ Public Class NewTask
                 Exit Sub
             End If
             ' When the chosen day has already passed this month, the date is that day in the
-            ' following month; otherwise the date stays in this month, so today the 10th with 25
-            ' chosen gives +15 days.
+            ' following month (its last day when that month is shorter); otherwise the date stays
+            ' in this month, so today the 10th with 25 chosen gives +15 days.
             If Date.Now.Date.Day > Val(cmbMonthly.Text) Then
                 Dim T1 As Date
                 Try
-                    T1 = New Date(Date.Now.Year, Date.Now.Month, 1).AddMonths(1).AddDays(Val(cmbMonthly.Text) - 1)
+                    T1 = New Date(Date.Now.Year, Date.Now.Month, 1).AddDays(Val(cmbMonthly.Text) - 1).AddMonths(1)
                 Catch ex As Exception
 
                 End Try
@@ -199,9 +199,9 @@ Public Class NewTask
             SelectedDay = cmbDay.Text
         ElseIf radSelDate.Checked = True Then
             Mode = "SelDate"
-            ' The save is refused only when the date is before today and the time is not later
-            ' than now; any other combination keeps the chosen date.
-            If dtpSelDate.Value.Date < Date.Now.Date And dtpTime.Value.TimeOfDay <= Date.Now.TimeOfDay Then
+            ' The save is refused when the chosen date and time are not later than now;
+            ' otherwise the chosen date is kept.
+            If dtpSelDate.Value.Date.Add(dtpTime.Value.TimeOfDay) <= Date.Now Then
                 MessageBox.Show("Plese Select Valid Date and Time", "SyncQuick FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             Else
@@ -364,6 +364,11 @@ Public Class NewTask
         ' Resets the interval after the minute-aligned first tick set in NewTask_Load.
         Timer1.Interval = 60000
         dtpTime.Value = Date.Now
+    End Sub
+
+    Private Sub dtpTime_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpTime.Enter
+        ' The time picker keeps the current time only until the user goes to it to pick a time.
+        Timer1.Enabled = False
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

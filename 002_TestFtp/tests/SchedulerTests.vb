@@ -88,16 +88,23 @@ Public Class SchedulerTests
         Answer = DialogResult.Yes
         Dim loaded As String = ""
         OnForm("frmTaskEdit", Sub(f)
+                                  CType(Ctl(f, "Timer1"), Timer).Interval = 1 ' the next minute comes before the user saves
+                                  Pump(200)
                                   loaded = Ctl(f, "txtTaskName").Text & " " & Ctl(f, "cmbSiteName").Text & " " & CType(Ctl(f, "dtpTime"), DateTimePicker).Value.ToString("H:mm") & " " & Ctl(f, "radDaily").Checked
                                   Ctl(f, "txtTaskName").Text = "t1b"
-                                  Ctl(f, "radSelDay").Checked = True
+                                  Ctl(f, "radSelDate").Checked = True
+                                  Ctl(f, "dtpSelDate").Value = Date.Today
+                                  Ctl(f, "dtpTime").Value = Date.Today
+                                  Click(f, "btnSave")
+                                  Ctl(f, "radMonthly").Checked = True
                                   Click(f, "btnSave")
                               End Sub)
         CType(Ctl(s, "lstTask"), ListView).Items(0).Selected = True
         Click(s, "btnEdittask")
         Assert.Equal("t1 conn 9:05 True", loaded)
         Assert.Equal({"t1b", "t2"}, Tasks(s))
-        Assert.Equal("1 SelDay", Column("t1b", "id || ' ' || Mode"))
+        Dim today As Date = Date.Today
+        Assert.Equal("1 Month " & CStr(If(today.Day > 1, New Date(today.Year, today.Month, 1).AddMonths(1), today)) & " 0:00", Column("t1b", "id || ' ' || Mode || ' ' || SelectedDate || ' ' || Time"))
 
         CType(Ctl(s, "lstTask"), ListView).Items(1).Selected = True
         Click(s, "btnDelTask")
@@ -111,7 +118,7 @@ Public Class SchedulerTests
                                       End Sub)
         Click(s, "btnViewLog")
         Assert.Equal({"a.txt"}, logged)
-        Assert.Equal({"Schedular", "NewTask", "Successfully Inserted", " Are Sure Want to Edit This Task t1", "frmTaskEdit", "Successfully Inserted",
+        Assert.Equal({"Schedular", "NewTask", "Successfully Inserted", " Are Sure Want to Edit This Task t1", "frmTaskEdit", "Plese Select Valid Date and Time", "Successfully Inserted",
                       " Are Sure Want to Delete This Task t2", "Successfully Deleted", "frmViewScheduledTak"}, Dialogs)
 
         Dim list As ListView = Ctl(s, "lstTask")
@@ -181,7 +188,10 @@ Public Class SchedulerTests
         Ctl(f, radio).Checked = True
         If picker <> "" Then Ctl(f, picker).SelectedIndex = index
         Ctl(f, "dtpSelDate").Value = Date.Today.AddDays(10)
+        CallOn(Ctl(f, "dtpTime"), "OnEnter", EventArgs.Empty) ' the user goes to the time picker and picks 0:00
         Ctl(f, "dtpTime").Value = Date.Today
+        CType(Ctl(f, "Timer1"), Timer).Interval = 1 ' the next minute comes before the user saves
+        Pump(200)
         Click(f, "btnSave")
         Assert.Equal({"Successfully Inserted"}, Dialogs)
         Assert.Equal(mode & " " & CStr(first) & " 0:00 U N", Column("n1", "Mode || ' ' || SelectedDate || ' ' || Time || ' ' || type || ' ' || shut"))
@@ -296,7 +306,11 @@ Public Class SchedulerTests
             Task(Sql("select count(*) + 1 from Schedular"), m, m, CStr(Date.Today), time, site:="elsewhere")
         Next
         Open()
+        If Now.Second = 0 Then Threading.Thread.Sleep(1000)
+        Dim at As Date = Now
         Tick()
+        ' The next tick comes at the start of the next minute, so the ticks cannot drift past one.
+        Assert.InRange(CType(Ctl(main, "tmrSchedule"), Timer).Interval, (59 - at.Second) * 1000, (60 - at.Second) * 1000)
         Dim today As Date = Date.Today
         Assert.Equal({today.AddDays(1), today.AddDays(7), today.AddMonths(1), today.AddDays(3), today}.Select(Function(d) CStr(d)),
                      {"Daily", "Week", "Month", "SelDay", "SelDate"}.Select(Function(m) Column(m, "SelectedDate")))
