@@ -1,6 +1,7 @@
 /*
- * Whole-file FTP operations on port 21 through FtpWebRequest, one request per call, logged in with
- * the user and password given. FTPItem's folder transfers send each file through one of these.
+ * Whole-file FTP operations on the given port (21 if none is given) through FtpWebRequest, one
+ * request per call, logged in with the user and password given. FTPItem's folder transfers send
+ * each file through one of these.
  */
 using System;
 using System.Collections.Generic;
@@ -14,17 +15,19 @@ namespace myFtp
         private string hostname;
         private string username;
         private string password;
+        private int port;
 
-        public FTPclient(string hostname, string username, string password)
+        public FTPclient(string hostname, string username, string password, int port = 21)
         {
             this.hostname = hostname;
             this.username = username;
             this.password = password;
+            this.port = port;
         }
 
         private FtpWebRequest GetRequest(string path, string method)
         {
-            FtpWebRequest request = (FtpWebRequest)WebRequest.Create("ftp://" + hostname + "/" + path.TrimStart('/'));
+            FtpWebRequest request = (FtpWebRequest)WebRequest.Create("ftp://" + hostname + ":" + port + "/" + path.TrimStart('/'));
             request.Credentials = new NetworkCredential(username, password);
             request.Method = method;
             request.UseBinary = true;

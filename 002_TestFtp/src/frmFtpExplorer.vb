@@ -78,7 +78,7 @@ Public Class frmFtpExplorer
             Cursor = Cursors.WaitCursor
             lvRemote.Items.Clear()
 
-            Dim client As New FTPclient(host, username, password)
+            Dim client As New FTPclient(host, username, password, CInt(port))
 
             For Each fileinfo As FTPfileInfo In client.ListDirectoryDetail(remotepath)
                 If fileinfo.FileType = FTPfileInfo.DirectoryEntryTypes.File Then

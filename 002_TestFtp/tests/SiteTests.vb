@@ -144,6 +144,26 @@ Public Class SiteTests
     End Sub
 
     <Fact>
+    Public Sub RemoteFolderBrowserConnectsToTheSitesPort()
+        ' a relay on a free port to the shared server stands for a server on a port other than 21
+        Dim relay As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        relay.Start()
+        Dim relayed As Threading.Tasks.Task = relay.AcceptTcpClientAsync().ContinueWith(Sub(accepted)
+                                                                                            Dim server As New Net.Sockets.TcpClient("127.0.0.1", 21)
+                                                                                            accepted.Result.GetStream.CopyToAsync(server.GetStream)
+                                                                                            server.GetStream.CopyToAsync(accepted.Result.GetStream)
+                                                                                        End Sub)
+        Sql("update SiteMgr set port=@p0 where SiteName='b'", CType(relay.LocalEndpoint, Net.IPEndPoint).Port)
+        Using explorer As New TestFtp.frmFtpExplorer("b")
+            explorer.Show()
+            PumpUntil(Function() CStr(Ctl(explorer, "lvRemote").Tag) = "/")
+            Assert.Contains("sites_b", CType(Ctl(explorer, "lvRemote"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        End Using
+        relay.Stop()
+        Assert.Equal(Threading.Tasks.TaskStatus.RanToCompletion, relayed.Status)
+    End Sub
+
+    <Fact>
     Public Sub DeleteRemovesTheSiteFromTheLists()
         Modal("ViewDetailsToolStripMenuItem", Sub(f)
                                                   Choose(f, "a")
