@@ -22,9 +22,9 @@ Public Class frmSite
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim exists As Boolean
-        ' The ElseIf chain stops at the first empty field, so only one check or default applies
-        ' per click. For example, an empty user name with Anonymous checked becomes "Anonymous",
-        ' but an empty port is then left empty and Val turns it into 0.
+        ' The ElseIf chain stops at the first empty field; an empty user name with Anonymous
+        ' checked becomes "Anonymous". Each empty protocol, port or retry field then gets its
+        ' default.
         If txtSite.Text = "" Then
             MessageBox.Show("Please Enter Site Name", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -44,11 +44,14 @@ Public Class frmSite
                 MessageBox.Show("Please Enter Password", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-        ElseIf txtProtoCol.Text = "" Then
+        End If
+        If txtProtoCol.Text = "" Then
             txtProtoCol.Text = "FTP"
-        ElseIf txtPort.Text = "" Then
+        End If
+        If txtPort.Text = "" Then
             txtPort.Text = "21"
-        ElseIf txtRetry.Text = "" Then
+        End If
+        If txtRetry.Text = "" Then
             txtRetry.Text = "2"
         End If
 

@@ -233,7 +233,7 @@ Public Class SiteTests
     <Fact>
     Public Sub NewFtpSiteAddsASiteWithTheFolderPickedInTheExplorer()
         Modal("btnNewFtpSite_Click", Sub(f)
-                                         Fill(f, "txtSite", "new", "txtIP", "127.0.0.1", "txtUserName", FtpUser, "txtPassword", FtpPass)
+                                         Fill(f, "txtSite", "new", "txtIP", "127.0.0.1", "txtUserName", FtpUser, "txtPassword", FtpPass, "txtProtoCol", "", "txtPort", "", "txtRetry", "")
                                          Click(f, "btnBrowse")
                                          Click(f, "Button1")
                                      End Sub,
@@ -245,7 +245,7 @@ Public Class SiteTests
                   Click(explorer, "Button1")
               End Sub)
         Assert.Equal({"frmSite", "FrmExplorer", "Successfully Inserted"}, Dialogs)
-        Assert.Equal("127.0.0.1 NO FTP 21 /tmp Y", Row("new", "host,LoginMethod,ProtocolType,port,localdir,status"))
+        Assert.Equal("127.0.0.1 NO FTP 21 2 /tmp Y", Row("new", "host,LoginMethod,ProtocolType,port,retry,localdir,status"))
         Assert.False(CBool(Ctl(main, "FlagConnect")))
     End Sub
 
