@@ -254,7 +254,8 @@ Public Class SiteManager
             Exit Sub
         End If
         ' An anonymous login may leave the user name empty; it is then filled with "Anonymous"
-        ' before saving. A normal login with no user name or password stops the save.
+        ' before saving. A normal login with no user name or password stops the save. An empty
+        ' port becomes "21", whichever login is chosen.
         If Me.txtUserName.Text = "" Then
             If Me.radAnonumous.Checked = False Then
                 MessageBox.Show("Please Enter User Name", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -267,7 +268,8 @@ Public Class SiteManager
                 MessageBox.Show("Please Enter Password", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-        ElseIf Me.txtPort.Text = "" Then
+        End If
+        If Me.txtPort.Text = "" Then
             Me.txtPort.Text = "21"
 
         End If
