@@ -147,7 +147,7 @@ Public Class SiteManager
             End If
         ElseIf MAction = "SAVE" Then
             ' After a successful insert or update the fields are cleared, yet Edit, Delete and
-            ' Connect are re-enabled. Edit and Delete still check for an empty site name
+            ' Connect are re-enabled. Edit, Delete and Connect still check for an empty site name
             ' themselves.
             Me.btnSave.Enabled = False
             Me.btnDelete.Enabled = True
@@ -470,10 +470,11 @@ Public Class SiteManager
 
     ''' <summary>
     ''' Hands the chosen profile to the main window through its site-name box, then closes this
-    ''' form. Connect is refused until some node has been selected.
+    ''' form. Connect is refused until some node has been selected, and while the fields are
+    ''' cleared.
     ''' </summary>
     Private Sub btnConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnection.Click
-        If Sel = False Then
+        If Sel = False Or Me.txtSite.Text = "" Then
             MessageBox.Show("Plase Select A Site to Connect", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             ' Passes only the site name from the detail field. Other settings stay here, and any
