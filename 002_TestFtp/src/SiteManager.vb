@@ -223,7 +223,7 @@ Public Class SiteManager
             cmd.CommandType = CommandType.Text
             cmd.Connection = cn
             cmd.CommandText = "Update SiteMgr set Status='N' where siteName=@siteName and Status='Y'"
-            cmd.Parameters.AddWithValue("@siteName", txtSite.Text.Trim)
+            cmd.Parameters.AddWithValue("@siteName", txtSite.Text)
             ' Opened only when closed, and Finally closes it even if the update throws.
             If cn.State = ConnectionState.Closed Then cn.Open()
             cmd.ExecuteNonQuery()
