@@ -8,8 +8,8 @@
 ''' </summary>
 Public Class frmSite
     ''' <summary>
-    ''' Set True when the max(slno) query succeeds and False when it throws; a duplicate name or a
-    ''' failed insert leaves it unchanged, so it keeps its value across clicks.
+    ''' Set True when the max(slno) query succeeds and False when it or the insert throws; a
+    ''' duplicate name leaves it unchanged, so it keeps its value across clicks.
     ''' </summary>
     Dim st As Boolean = False
     Private Sub frmSite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -109,8 +109,8 @@ Public Class frmSite
             ' status is always "Y", and the hidden cmbRule supplies whatever text it holds.
             Call AddNewRecord(n, txtSite.Text, txtIP.Text, txtUserName.Text, txtPassword.Text, txtComments.Text, lm, txtProtoCol.Text, CInt(Val(txtPort.Text)), CInt(Val(txtTimeout.Text)), CInt(Val(txtRetry.Text)), txtRDir.Text, txtLDir.Text, cmbRule.Text, "Y")
             ' On the connect path the form stays open so that btnConnection_Click can still read
-            ' txtSite and st.
-            If called = "Connect" Then
+            ' txtSite and st. A failed insert also leaves it open, as a failed max(slno) does.
+            If called = "Connect" Or st = False Then
                 Exit Sub
             End If
             Me.Close()
@@ -126,7 +126,7 @@ Public Class frmSite
             cmd1.Connection = GloBals.cn
 
             ' No column list is given, so the fifteen values must match the column order of
-            ' Sitemgr. A failure only shows a message; the caller is not told.
+            ' Sitemgr. A failure shows a message and sets st to False for the caller.
             cmd1.CommandText = "Insert into Sitemgr values(@Slno,@SiteName,@host,@UserName,@Password,@Comments,@LoginMethod,@ProtocolType,@port,@timeout,@retry,@rdir,@ldir,@rules,@status)"
             cmd1.Parameters.AddWithValue("@Slno", Slno)
             cmd1.Parameters.AddWithValue("@SiteName", SiteName)
@@ -151,6 +151,7 @@ Public Class frmSite
 
         Catch ex As Exception
             MessageBox.Show("Sorry !Error Occured!Please Try Again", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            st = False
         Finally
             If GloBals.cn.State = ConnectionState.Open Then
                 GloBals.cn.Close()
