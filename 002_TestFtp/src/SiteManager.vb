@@ -147,7 +147,7 @@ Public Class SiteManager
             End If
         ElseIf MAction = "SAVE" Then
             ' After a successful insert or update the fields are cleared, yet Edit, Delete and
-            ' Connect are re-enabled. Edit and Delete still check for an empty site name
+            ' Connect are re-enabled. Edit, Delete and Connect still check for an empty site name
             ' themselves.
             Me.btnSave.Enabled = False
             Me.btnDelete.Enabled = True
@@ -223,7 +223,7 @@ Public Class SiteManager
             cmd.CommandType = CommandType.Text
             cmd.Connection = cn
             cmd.CommandText = "Update SiteMgr set Status='N' where siteName=@siteName and Status='Y'"
-            cmd.Parameters.AddWithValue("@siteName", txtSite.Text.Trim)
+            cmd.Parameters.AddWithValue("@siteName", txtSite.Text)
             ' Opened only when closed, and Finally closes it even if the update throws.
             If cn.State = ConnectionState.Closed Then cn.Open()
             cmd.ExecuteNonQuery()
@@ -254,7 +254,8 @@ Public Class SiteManager
             Exit Sub
         End If
         ' An anonymous login may leave the user name empty; it is then filled with "Anonymous"
-        ' before saving. A normal login with no user name or password stops the save.
+        ' before saving. A normal login with no user name or password stops the save. An empty
+        ' port becomes "21", whichever login is chosen.
         If Me.txtUserName.Text = "" Then
             If Me.radAnonumous.Checked = False Then
                 MessageBox.Show("Please Enter User Name", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -267,7 +268,8 @@ Public Class SiteManager
                 MessageBox.Show("Please Enter Password", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-        ElseIf Me.txtPort.Text = "" Then
+        End If
+        If Me.txtPort.Text = "" Then
             Me.txtPort.Text = "21"
 
         End If
@@ -468,10 +470,11 @@ Public Class SiteManager
 
     ''' <summary>
     ''' Hands the chosen profile to the main window through its site-name box, then closes this
-    ''' form. Connect is refused until some node has been selected.
+    ''' form. Connect is refused until some node has been selected, and while the fields are
+    ''' cleared.
     ''' </summary>
     Private Sub btnConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnection.Click
-        If Sel = False Then
+        If Sel = False Or Me.txtSite.Text = "" Then
             MessageBox.Show("Plase Select A Site to Connect", "Prominent Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             ' Passes only the site name from the detail field. Other settings stay here, and any
