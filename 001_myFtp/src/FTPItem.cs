@@ -362,7 +362,7 @@ namespace myFtp
                 this.delegateUpdateStatus(this, totalbytes, FTPStatus.TRANSFERRING);
                 // A new FTPclient login is made for every file, so a folder of n files opens n
                 // extra sessions next to this one.
-                FTPclient ftp = new FTPclient(remoteHost, user, password);
+                FTPclient ftp = new FTPclient(remoteHost, user, password, controlPort);
 
                 ftp.Upload(fileInfo, remoteFile + "//" + fileInfo.Name);
                 // Example: with totalbytes at 0 and files of 100 and 250 bytes, the callbacks
@@ -398,7 +398,7 @@ namespace myFtp
             foreach (FileInfo fileInfo in GetF)
             {
                 this.delegateUpdateStatus(this, totalbytes, FTPStatus.TRANSFERRING);
-                FTPclient ftp = new FTPclient(remoteHost, user, password);
+                FTPclient ftp = new FTPclient(remoteHost, user, password, controlPort);
 
                 ftp.Upload(fileInfo, remoteFile + "//" + fileInfo.Name);
                 totalbytes = fileInfo.Length + totalbytes;
@@ -693,7 +693,7 @@ namespace myFtp
                     // totalbytes instead.
                     size = size + fi.Size;
                     delegateUpdateStatus(this, totalbytes, FTPStatus.TRANSFERRING);
-                    FTPclient ftp = new FTPclient(remoteHost, user, password);
+                    FTPclient ftp = new FTPclient(remoteHost, user, password, controlPort);
 
                     // The true argument is passed to FTPclient.Download as given for every file.
                     ftp.Download(remoteFile + "//" + fi.Filename, localPath + "\\" + fi.Filename, true);
@@ -735,7 +735,7 @@ namespace myFtp
                 else
                 {
                     size = size + fi.Size;
-                    FTPclient ftp = new FTPclient(remoteHost, user, password);
+                    FTPclient ftp = new FTPclient(remoteHost, user, password, controlPort);
 
                     ftp.Download(remoteFile + "//" + fi.Filename, localPath + "\\" + fi.Filename, true);
 

@@ -127,7 +127,7 @@ Partial Public Class Main
 
                 ' The name clash check looks at the names the server lists in the scheduled
                 ' remote folder.
-                For Each entry As FTPfileInfo In New FTPclient(host, user, password).ListDirectoryDetail(RemotePath)
+                For Each entry As FTPfileInfo In New FTPclient(host, user, password, port).ListDirectoryDetail(RemotePath)
                     If (entry.Filename = name) Then
                         tx = "Do you want to overwrite ?"
                         ' Yes adds the grid row and queues the item; No ends the run without
@@ -196,7 +196,7 @@ Partial Public Class Main
                 FTPI.direction = 1
                 ' A separate client with the stored credentials asks the server about RemotePath:
                 ' an existing file gets its size fetched, anything else is queued as a folder.
-                Dim ftpf As New FTPclient(host, user, password)
+                Dim ftpf As New FTPclient(host, user, password, port)
                 If ftpf.FtpFileExists(RemotePath) Then
                     FTPI.dirFlag = False
                     FTPI.size = ftpf.GetFileSize(RemotePath)
