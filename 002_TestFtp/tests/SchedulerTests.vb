@@ -295,7 +295,8 @@ Public Class SchedulerTests
         Assert.Equal("scheduled", File.ReadAllText(target))
         Assert.True(CBool(Ctl(main, "FlagConnect")))
         Assert.Equal(CStr(Date.Today.AddDays(1)), Column("run", "SelectedDate"))
-        Assert.Equal("f.txt Scheduled", CStr(Sql("select name || ' ' || type from log")))
+        ' The log keeps the task's own paths, whatever folders the panes show.
+        Assert.Equal("f.txt Scheduled " & local & "\f.txt /sched_run" & type & "/f.txt", CStr(Sql("select name || ' ' || type || ' ' || localPath || ' ' || remotePath from log")))
     End Sub
 
     <Fact>
