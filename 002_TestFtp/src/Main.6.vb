@@ -378,6 +378,7 @@ Partial Public Class Main
                             Me.Cursor = Cursors.Default
                             Exit Sub
                         End If
+                        Exit For
                     End If
                 Next
                 ftpItem = New myFtp.FTPItem(host, port)

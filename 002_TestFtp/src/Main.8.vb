@@ -187,6 +187,7 @@ Partial Public Class Main
                             Me.Cursor = Cursors.Default
                             Exit Sub
                         End If
+                        Exit For
                     End If
                 Next
                 Dim FTPI As New FTPItem(host, port)
@@ -529,6 +530,7 @@ Partial Public Class Main
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
+                    Exit For
                 End If
 
             Next

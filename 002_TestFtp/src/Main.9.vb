@@ -170,6 +170,7 @@ Partial Public Class Main
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
+                    Exit For
                 End If
             Next
 
