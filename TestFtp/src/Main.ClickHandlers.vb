@@ -1,5 +1,4 @@
 Imports System.IO
-Imports UI.NET
 Imports CodeVendor
 Imports CodeVendor.Controls
 Imports System.Data

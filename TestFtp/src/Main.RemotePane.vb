@@ -1,10 +1,9 @@
 Imports ExplorerControls
 Imports System.Windows.Forms.TreeView
 Imports System.Threading
-Imports MyFTPClass.myFtp
+Imports myFtp
 Imports System.Windows.Forms
 Imports System.IO
-Imports TestFtp.Utilities.FTP
 Imports System.Management
 Partial Public Class Main
     Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Imports System.Collections
 Imports System.Threading
 Imports System.ComponentModel
 Imports System.Timers
-Imports MyFTPClass
+Imports myFtp
 Imports System.Diagnostics
 Imports System.Security.Principal
 Imports System.Threading.Thread
