@@ -1317,7 +1317,6 @@ namespace myFtp
 
         public void pause()
         {
-            string temp = "";
             currentstatus = "pause";
             // Suspend freezes the worker wherever it is, so the control and data sockets stay open
             // until Resume.
@@ -1326,7 +1325,6 @@ namespace myFtp
 
         public void KIll()
         {
-            string temp = "";
             currentstatus = "abort";
             ThreadStart th = new ThreadStart(Quit);
             Thread t = new Thread(th);
@@ -1347,7 +1345,6 @@ namespace myFtp
         }
         public void Resume()
         {
-            string temp = "";
             currentstatus = "resume";
             // Continues a thread frozen by pause.
             thread.Resume();
