@@ -3,7 +3,7 @@
  */
 namespace myFtp
 {
-    /// <summary>TYPE sent to the server: BINARY is TYPE I, anything else is TYPE A.</summary>
+    /// <summary>TYPE sent to the server: ASCII is TYPE A, anything else is TYPE I.</summary>
     public enum FTPTransferType { ASCII, BINARY, UsePassive }
 
     /// <summary>PASV opens the data connection to the server, ACTIVE lets the server connect back.</summary>
