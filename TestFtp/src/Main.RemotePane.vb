@@ -371,13 +371,11 @@ Partial Public Class Main
                 ' PopulateRemotes is queued with BeginInvoke, so it runs after this handler
                 ' returns and the cursor has been reset.
                 remotePath = ftp.Pwd
-                Dim flagDel As PopulateRemotesDelegate = New PopulateRemotesDelegate(AddressOf Me.PopulateRemotes)
-                Me.BeginInvoke(flagDel)
+                Me.BeginInvoke(New PopulateRemotesDelegate(AddressOf Me.PopulateRemotes))
             Else
                 ftp.Chdir(str)
                 remotePath = ftp.Pwd
-                Dim flagDel As PopulateRemotesDelegate = New PopulateRemotesDelegate(AddressOf Me.PopulateRemotes)
-                Me.BeginInvoke(flagDel)
+                Me.BeginInvoke(New PopulateRemotesDelegate(AddressOf Me.PopulateRemotes))
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Teldavia Pro FTP", MessageBoxButtons.OK, MessageBoxIcon.Information)
