@@ -168,8 +168,7 @@ Partial Public Class Main
     ''' </summary>
     Private Sub NewFtpMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim strHelpFile As String = Application.StartupPath & "\App_Help\Pro FTP.chm"
-        HelpProvider1.HelpNamespace = strHelpFile
+        HelpProvider1.HelpNamespace = Application.StartupPath & "\App_Help\Pro FTP.chm"
 
         SetupDataGridView()
         ' Turning off the cross-thread check lets Connect, which runs on a worker thread, set the
@@ -965,8 +964,7 @@ Partial Public Class Main
                 CalledFor = "Connect"
                 ' BeginInvoke queues PopulateRemotes on the UI thread and does not wait. CalledFor
                 ' is set just before, so PopulateRemotes can read it.
-                Dim populateRemoteDelegate As New PopulateRemotesDelegate(AddressOf PopulateRemotes)
-                Me.BeginInvoke(populateRemoteDelegate)
+                Me.BeginInvoke(New PopulateRemotesDelegate(AddressOf PopulateRemotes))
                 ' The queue gets its own copy of the credentials and this form, and may use up to
                 ' 20 threads for transfers.
                 queue = New FTPQueue(host, user, password, Me)
@@ -1046,8 +1044,7 @@ Partial Public Class Main
 
         End If
         ' An empty column value also gives an empty string.
-        Dim str As String = ds.Tables(0).Rows(0)(11).ToString
-        Return str
+        Return ds.Tables(0).Rows(0)(11).ToString
     End Function
 
 End Class
