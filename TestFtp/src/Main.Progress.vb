@@ -310,13 +310,13 @@ Partial Public Class Main
 
                             If FTPItem.dirFlag = True Then
 
-                                AddRowsToGrid(FTPItem, 0, "Manual", "Uploading")
+                                AddRowsToGrid(FTPItem, myFtp.FTPDirection.Up, "Manual", "Uploading")
                                 queue.queuedItems.Add(FTPItem)
 
                                 Me.Cursor = Cursors.Default
                                 Exit Sub
                             Else
-                                AddRowsToGrid(FTPItem, 0, "Manual", "Uploading")
+                                AddRowsToGrid(FTPItem, myFtp.FTPDirection.Up, "Manual", "Uploading")
                                 queue.queuedItems.Add(FTPItem)
 
                                 Me.Cursor = Cursors.Default
@@ -332,10 +332,10 @@ Partial Public Class Main
                 Next
                 ' Reached only when no remote entry has the same name.
                 If FTPItem.dirFlag = True Then
-                    AddRowsToGrid(FTPItem, 0, "Manual", "Uploading")
+                    AddRowsToGrid(FTPItem, myFtp.FTPDirection.Up, "Manual", "Uploading")
                     queue.queuedItems.Add(FTPItem)
                 Else
-                    AddRowsToGrid(FTPItem, 0, "Manual", "Uploading")
+                    AddRowsToGrid(FTPItem, myFtp.FTPDirection.Up, "Manual", "Uploading")
 
                     queue.queuedItems.Add(FTPItem)
                 End If

@@ -127,8 +127,8 @@ Partial Public Class Main
             command.Connection = cn
 
             Dim directionStr As String = ""
-            If direction = 0 Then directionStr = "Uploading"
-            If direction = 1 Then directionStr = "Downloading"
+            If direction = myFtp.FTPDirection.Up Then directionStr = "Uploading"
+            If direction = myFtp.FTPDirection.Down Then directionStr = "Downloading"
             ' The item's own paths, the same as grid cells 5 and 6.
             Dim localPath As String = item.localPath
             Dim remotePath As String = item.remotePath

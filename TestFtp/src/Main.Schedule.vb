@@ -99,7 +99,7 @@ Partial Public Class Main
                     FTPI.dirFlag = False
                     FTPI.size = GetFileSize(LocalPath)
                     FTPI.date = System.IO.File.GetCreationTime(LocalPath)
-                    FTPI.direction = 0
+                    FTPI.direction = FTPDirection.Up
                 Else
                     FTPI.dirFlag = True
                 End If
@@ -194,7 +194,7 @@ Partial Public Class Main
                 FTPI.name = name
                 FTPI.localPath = DLocalPath
                 FTPI.remotePath = RemotePath
-                FTPI.direction = 1
+                FTPI.direction = FTPDirection.Down
                 ' A separate client with the stored credentials asks the server about RemotePath:
                 ' an existing file gets its size fetched, anything else is queued as a folder.
                 Dim ftpf As New FTPclient(host, user, password, port)
