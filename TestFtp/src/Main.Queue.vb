@@ -67,8 +67,7 @@ Partial Public Class Main
                 ' runs only when no name matched.
                 For i As Integer = 0 To lvRemote.Items.Count - 1
                     If lvRemote.Items.Item(i).Text.ToString() = lc Then
-                        Dim caption As String = "Do you want to overwrite ?"
-                        If MessageBox.Show(Me, caption, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                        If MessageBox.Show(Me, "Do you want to overwrite ?", "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                             AddRowsToGrid(ftpItem, myFtp.FTPDirection.Up, "Manual", "In Queue")
                             Me.Cursor = Cursors.Default
                             Exit Sub
@@ -414,8 +413,7 @@ Partial Public Class Main
                 ' item and No abandons it, and every path adds the grid row before appending to
                 ' queue.queuedItems.
                 If System.IO.Directory.Exists(localPath) = True Or System.IO.File.Exists(localPath) = True Then
-                    Dim caption As String = "Do you want to overwrite ?"
-                    If MessageBox.Show(Me, caption, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                    If MessageBox.Show(Me, "Do you want to overwrite ?", "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         If ftpItem.dirFlag = True Then
                             AddRowsToGrid(ftpItem, myFtp.FTPDirection.Down, "Manual", "Downloading")
                             queue.queuedItems.Add(ftpItem)
