@@ -326,7 +326,7 @@ Partial Public Class Main
                 ' existing name is queued at most once, and the code after the loop runs only when
                 ' no remote item has that name.
                 For I = 0 To lvRemote.Items.Count - 1
-                    If lvRemote.Items(I).Text.ToString = Me.expLV.FocusedItem.Text Then
+                    If lvRemote.Items(I).Text = Me.expLV.FocusedItem.Text Then
                         Dim msg As String
                         msg = "Do you want to overwrite ?"
                         If MessageBox.Show(Me, msg, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then

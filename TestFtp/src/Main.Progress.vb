@@ -304,7 +304,7 @@ Partial Public Class Main
                 ' cancels, and both leave the method.
                 For i = 0 To lvRemote.Items.Count - 1
 
-                    If lvRemote.Items.Item(i).Text.ToString = file Then
+                    If lvRemote.Items.Item(i).Text = file Then
                         messageStr = "Do you want to overwrite ?"
                         If (MessageBox.Show(Me, messageStr, "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes) Then
 

@@ -66,7 +66,7 @@ Partial Public Class Main
                 ' item, No abandons it. Either way the handler returns, so the final AddRowsToGrid
                 ' runs only when no name matched.
                 For i As Integer = 0 To lvRemote.Items.Count - 1
-                    If lvRemote.Items.Item(i).Text.ToString() = lc Then
+                    If lvRemote.Items.Item(i).Text = lc Then
                         If MessageBox.Show(Me, "Do you want to overwrite ?", "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                             AddRowsToGrid(ftpItem, myFtp.FTPDirection.Up, "Manual", "In Queue")
                             Me.Cursor = Cursors.Default

@@ -106,7 +106,7 @@ Partial Public Class Main
                 ' Takes the text after the last backslash, e.g. "C:\data\report.txt" gives
                 ' "report.txt"; with no backslash LastIndexOf returns -1 and the whole string is
                 ' used.
-                name = LocalPath.Substring(LocalPath.LastIndexOf("\") + 1, LocalPath.ToString().Length - LocalPath.LastIndexOf("\") - 1)
+                name = LocalPath.Substring(LocalPath.LastIndexOf("\") + 1, LocalPath.Length - LocalPath.LastIndexOf("\") - 1)
                 FTPI.name = name
                 FTPI.slno = slno
                 FTPI.shutstatus = shut
@@ -173,7 +173,7 @@ Partial Public Class Main
                 ' Takes the text after the last slash, e.g. "/pub/a.zip" gives "a.zip", and the
                 ' local target becomes LocalPath plus a backslash plus that name, e.g.
                 ' "C:\in\a.zip".
-                name = RemotePath.Substring(RemotePath.LastIndexOf("/") + 1, RemotePath.ToString().Length - RemotePath.LastIndexOf("/") - 1)
+                name = RemotePath.Substring(RemotePath.LastIndexOf("/") + 1, RemotePath.Length - RemotePath.LastIndexOf("/") - 1)
                 Dim DLocalPath As String = LocalPath & "\" & name
 
                 Dim item As ListViewItem
