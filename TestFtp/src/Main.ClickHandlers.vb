@@ -27,7 +27,7 @@ Partial Public Class Main
         Dim I As Integer
         Dim lName As String
         Dim sourceInfo As FTPItem
-        Dim tempValue As String
+        Dim localPath As String
 
         ' An empty grid leaves nothing to process, so the cursor is reset and the handler returns
         ' before the loop.
@@ -56,14 +56,14 @@ Partial Public Class Main
                             End If
 
                             Me.Cursor = Cursors.WaitCursor
-                            tempValue = dtgProgress.Rows(I).Cells(5).Value.ToString
+                            localPath = dtgProgress.Rows(I).Cells(5).Value.ToString
                             sourceInfo = New FTPItem(host, port)
 
                             ' Only an existing local file gets a size and the Put direction. Any
                             ' other path is flagged as a directory.
-                            If IO.File.Exists(tempValue) Then
+                            If IO.File.Exists(localPath) Then
                                 sourceInfo.dirFlag = False
-                                sourceInfo.size = GetFileSize(tempValue)
+                                sourceInfo.size = GetFileSize(localPath)
                                 sourceInfo.direction = FTPDirection.Up
                             Else
                                 sourceInfo.dirFlag = True
@@ -94,8 +94,8 @@ Partial Public Class Main
                         Try
                             sourceInfo = New FTPItem(host, port)
                             sourceInfo.name = dtgProgress.Rows(I).Cells(0).Value.ToString
-                            tempValue = dtgProgress.Rows(I).Cells(5).Value.ToString
-                            sourceInfo.localPath = tempValue
+                            localPath = dtgProgress.Rows(I).Cells(5).Value.ToString
+                            sourceInfo.localPath = localPath
                             ' The remote path is the row's own, from cell 6.
                             sourceInfo.remotePath = dtgProgress.Rows(I).Cells(6).Value.ToString
                             sourceInfo.direction = FTPDirection.Down
@@ -152,19 +152,19 @@ Partial Public Class Main
 
             item = Me.lvRemote.FocusedItem
             Dim I As Integer
-            Dim C As String
+            Dim remoteItemPath As String
             ' Builds the dragged item's remote path and compares it with every grid row's remote
             ' path (cell 6). On a match, the prompt is shown and, unless the user chooses Yes, the
             ' drag ends there, so no FTPItem is created for an item already in the grid.
             For I = 0 To dtgProgress.Rows.Count - 1
-                C = ""
+                remoteItemPath = ""
                 If item.SubItems(3).Text = "/" Then
-                    C = item.SubItems(3).Text & "/" & item.SubItems(0).Text
+                    remoteItemPath = item.SubItems(3).Text & "/" & item.SubItems(0).Text
                 Else
-                    C = item.SubItems(3).Text & "/" & item.SubItems(0).Text
+                    remoteItemPath = item.SubItems(3).Text & "/" & item.SubItems(0).Text
                 End If
 
-                If C = dtgProgress.Rows(I).Cells(6).Value.ToString Then
+                If remoteItemPath = dtgProgress.Rows(I).Cells(6).Value.ToString Then
                     If MessageBox.Show("This File is Already in Process!do You want to Continue", "Pro FTP", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
                         Me.Cursor = Cursors.Default
                         Exit Sub
