@@ -39,8 +39,8 @@ Partial Public Class Main
                 ' Takes the text after the last backslash. For "C:\data\report.txt", LastIndexOf
                 ' gives 7, so the substring starts at 8 with length 18 - 7 - 1 = 10, giving
                 ' "report.txt". A path with no backslash is returned whole.
-                Dim lc As String = item.SubItems.Item(5).Text.Substring(item.SubItems.Item(5).Text.LastIndexOf("\") + 1, item.SubItems.Item(5).Text.Length - item.SubItems.Item(5).Text.LastIndexOf("\") - 1)
-                ftpItem.name = lc
+                Dim fileName As String = item.SubItems.Item(5).Text.Substring(item.SubItems.Item(5).Text.LastIndexOf("\") + 1, item.SubItems.Item(5).Text.Length - item.SubItems.Item(5).Text.LastIndexOf("\") - 1)
+                ftpItem.name = fileName
 
                 ' When the combo shows the Desktop entry (compared case-insensitively),
                 ' CShItem.DesktopDirectoryPath is used instead of the entry's own Path.
@@ -66,7 +66,7 @@ Partial Public Class Main
                 ' item, No abandons it. Either way the handler returns, so the final AddRowsToGrid
                 ' runs only when no name matched.
                 For i As Integer = 0 To lvRemote.Items.Count - 1
-                    If lvRemote.Items.Item(i).Text = lc Then
+                    If lvRemote.Items.Item(i).Text = fileName Then
                         If MessageBox.Show(Me, "Do you want to overwrite ?", "File already exits !", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                             AddRowsToGrid(ftpItem, myFtp.FTPDirection.Up, "Manual", "In Queue")
                             Me.Cursor = Cursors.Default
@@ -102,15 +102,15 @@ Partial Public Class Main
             MessageBox.Show("This Item is Already in Queue")
             Exit Sub
         End If
-        Dim lc As String = lvItem.SubItems(3).Text.Substring(lvItem.SubItems(3).Text.LastIndexOf("\") + 1, lvItem.SubItems(3).Text.Length - lvItem.SubItems(3).Text.LastIndexOf("\") - 1)
+        Dim fileName As String = lvItem.SubItems(3).Text.Substring(lvItem.SubItems(3).Text.LastIndexOf("\") + 1, lvItem.SubItems(3).Text.Length - lvItem.SubItems(3).Text.LastIndexOf("\") - 1)
         ' The combo text and the name are joined with no separator, so the combo text must already
         ' end with "/", e.g. "/pub/" and "a.txt" give "/pub/a.txt".
-        Dim remotePath As String = CmbRemoteCurrentDir.Text & lc
+        Dim remotePath As String = CmbRemoteCurrentDir.Text & fileName
 
         ' Twelve strings fill the grid's first twelve columns; columns 5 and 6 carry the local and
         ' remote paths that the duplicate checks elsewhere read.
         Dim row(11) As String
-        row(0) = lc
+        row(0) = fileName
         row(1) = Gftphost
         row(2) = Direction.ToString
         row(3) = lvItem.SubItems.Item(2).Text
