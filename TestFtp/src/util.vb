@@ -42,11 +42,11 @@ Public Class util
     Public Sub DeleteRemoteFolder()
         Try
 
-            Dim xx As New myFtp.FTPclient(frm.host, frm.user, frm.password)
-            For Each ff As myFtp.FTPfileInfo In xx.ListDirectoryDetail(filepath & "/" & filename)
-                If ff.FileType = 0 Then
+            Dim client As New myFtp.FTPclient(frm.host, frm.user, frm.password)
+            For Each fileinfo As myFtp.FTPfileInfo In client.ListDirectoryDetail(filepath & "/" & filename)
+                If fileinfo.FileType = 0 Then
                     Try
-                        frm.ftp.Delete(ff.Path & "/" & ff.Filename)
+                        frm.ftp.Delete(fileinfo.Path & "/" & fileinfo.Filename)
                     Catch ex As Exception
                     End Try
                 Else
@@ -54,8 +54,8 @@ Public Class util
                     ' are saved here and restored after it returns.
                     Dim parentPath As String = filepath
                     Dim parentName As String = filename
-                    filepath = ff.Path
-                    filename = ff.Filename
+                    filepath = fileinfo.Path
+                    filename = fileinfo.Filename
 
                     DeleteRemoteFolder()
                     filepath = parentPath
