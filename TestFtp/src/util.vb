@@ -44,7 +44,7 @@ Public Class util
 
             Dim client As New myFtp.FTPclient(frm.host, frm.user, frm.password)
             For Each fileinfo As myFtp.FTPfileInfo In client.ListDirectoryDetail(filepath & "/" & filename)
-                If fileinfo.FileType = 0 Then
+                If fileinfo.FileType = myFtp.FTPfileInfo.DirectoryEntryTypes.File Then
                     Try
                         frm.ftp.Delete(fileinfo.Path & "/" & fileinfo.Filename)
                     Catch ex As Exception
