@@ -319,7 +319,7 @@ Public Class SiteManager
 
             ' Protocol is fixed to "FTP", timeout to 120, retry to 5, and comments and rules to
             ' empty strings. Val of the port text gives 0 for non-numeric input.
-            Call AddNewRecord(MaxID, Me.txtSite.Text, Me.txtIP.Text, Me.txtUserName.Text, Me.txtPassword.Text, "", LoginType, "FTP", CInt(Val(Me.txtPort.Text)), CInt(Val(CObj(120))), CInt(Val(CObj(5))), Me.txtRDir.Text, Me.txtLDir.Text, "", "Y")
+            Call AddNewRecord(MaxID, Me.txtSite.Text, Me.txtIP.Text, Me.txtUserName.Text, Me.txtPassword.Text, "", LoginType, "FTP", CInt(Val(Me.txtPort.Text)), 120, 5, Me.txtRDir.Text, Me.txtLDir.Text, "", "Y")
         ElseIf MAction = "EDIT" Then
             ' Keeping the same name skips the duplicate check. Without this, the profile's own row
             ' would count as an existing site and the save would be refused.
@@ -333,7 +333,7 @@ Public Class SiteManager
             End If
             ' The row to change is chosen by Slno from the last FillSiteDetails call, not by name,
             ' which lets a rename succeed.
-            Call UpdateRecord(Slno, Me.txtSite.Text, Me.txtIP.Text, Me.txtUserName.Text, Me.txtPassword.Text, "", LoginType, "FTP", CInt(Val(Me.txtPort.Text)), CInt(Val(CObj(120))), CInt(Val(CObj(5))), Me.txtRDir.Text, Me.txtLDir.Text, "", "Y")
+            Call UpdateRecord(Slno, Me.txtSite.Text, Me.txtIP.Text, Me.txtUserName.Text, Me.txtPassword.Text, "", LoginType, "FTP", CInt(Val(Me.txtPort.Text)), 120, 5, Me.txtRDir.Text, Me.txtLDir.Text, "", "Y")
         End If
         ' Runs after either branch, including when the insert or update has shown an error, since
         ' those methods catch their own exceptions.
