@@ -5,7 +5,7 @@ Public Class Schedular
     ''' ShowDialog blocks until the new-task dialog closes, so the list is reloaded only afterwards
     ''' and picks up any row the dialog wrote.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewTask.Click
+    Private Sub btnNewTask_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewTask.Click
         Dim obj As New NewTask
         obj.ShowDialog()
         FillTasksNEW()
