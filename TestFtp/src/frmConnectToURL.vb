@@ -29,12 +29,12 @@ Public Class frmConnectToURL
     ''' connection itself when it finds it closed.
     ''' </summary>
     Private Sub FillSiteName()
-        Dim CmdGroupIsert As New SQLiteCommand
-        CmdGroupIsert.Connection = cn
-        CmdGroupIsert.CommandType = CommandType.Text
-        CmdGroupIsert.CommandText = "Select url From tbl_url"
+        Dim cmdUrls As New SQLiteCommand
+        cmdUrls.Connection = cn
+        cmdUrls.CommandType = CommandType.Text
+        cmdUrls.CommandText = "Select url From tbl_url"
         Dim T_Adapter As New SQLiteDataAdapter
-        T_Adapter.SelectCommand = CmdGroupIsert
+        T_Adapter.SelectCommand = cmdUrls
         Dim ST_Dataset As New DataSet
         T_Adapter.Fill(ST_Dataset)
         Me.cmbURL.Items.Clear()
