@@ -56,8 +56,7 @@ Public Class NewTask
         FileName = ""
         Dim front As New FrmExplorer
         front.ShowDialog()
-        Dim SelDir As String = FileName
-        txtLDir.Text = SelDir
+        txtLDir.Text = FileName
         FileName = ""
 
     End Sub

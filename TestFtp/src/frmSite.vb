@@ -169,8 +169,7 @@ Public Class frmSite
         GloBals.FileName = ""
         Dim lDIr As New FrmExplorer
         lDIr.ShowDialog()
-        Dim localDIr As String = GloBals.FileName
-        txtLDir.Text = localDIr
+        txtLDir.Text = GloBals.FileName
         GloBals.FileName = ""
     End Sub
 

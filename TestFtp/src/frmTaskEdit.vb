@@ -193,8 +193,7 @@ Public Class frmTaskEdit
         GloBals.FileName = ""
         Dim fe As New FrmExplorer
         fe.ShowDialog()
-        Dim xFile As String = GloBals.FileName
-        Me.txtLDir.Text = xFile
+        Me.txtLDir.Text = GloBals.FileName
         GloBals.FileName = ""
     End Sub
 
