@@ -249,11 +249,9 @@ Public Class frmTaskEdit
             ' Tuesday (2), Friday (5) is 5 - 2 = 3 days ahead and Monday (1) is 7 - 2 + 1 = 6 days
             ' ahead. Tuesday itself gives 7 days, so the same weekday moves to next week.
             If Me.cmbWeekly.SelectedIndex > System.DateTime.Now.Date.DayOfWeek Then
-                Dim xdate As Date = System.DateTime.Now.Date.AddDays(Me.cmbWeekly.SelectedIndex - System.DateTime.Now.Date.DayOfWeek)
-                nextrun = xdate.Date
+                nextrun = System.DateTime.Now.Date.AddDays(Me.cmbWeekly.SelectedIndex - System.DateTime.Now.Date.DayOfWeek)
             Else
-                Dim xdate As Date = System.DateTime.Now.Date.AddDays(7 - System.DateTime.Now.Date.DayOfWeek + Me.cmbWeekly.SelectedIndex)
-                nextrun = xdate.Date
+                nextrun = System.DateTime.Now.Date.AddDays(7 - System.DateTime.Now.Date.DayOfWeek + Me.cmbWeekly.SelectedIndex)
             End If
 
             inweek = Me.cmbWeekly.Text
@@ -267,11 +265,9 @@ Public Class frmTaskEdit
             ' 15 chosen, the run is 15 - 10 = 5 days ahead; on the 20th with day 5 chosen, it is
             ' the 5th of next month (its last day when that month is shorter).
             If System.DateTime.Now.Date.Day > Me.cmbMonthly.Text Then
-                Dim xdate As Date = System.DateTime.Now.Date.AddDays(CInt(Me.cmbMonthly.Text) - System.DateTime.Now.Date.Day).AddMonths(1)
-                nextrun = xdate.Date
+                nextrun = System.DateTime.Now.Date.AddDays(CInt(Me.cmbMonthly.Text) - System.DateTime.Now.Date.Day).AddMonths(1)
             Else
-                Dim xdate As Date = System.DateTime.Now.Date.AddDays(CInt(Me.cmbMonthly.Text) - System.DateTime.Now.Date.Day)
-                nextrun = xdate.Date
+                nextrun = System.DateTime.Now.Date.AddDays(CInt(Me.cmbMonthly.Text) - System.DateTime.Now.Date.Day)
             End If
             inmonth = Me.cmbMonthly.Text
         ElseIf radSelDay.Checked = True Then
@@ -284,11 +280,9 @@ Public Class frmTaskEdit
             ' days ahead: at 14:00 with time 09:00 and 3 days, that is three days from today.
             ' Otherwise the task runs today.
             If System.DateTime.Now.TimeOfDay > Me.dtpTime.Value.TimeOfDay Then
-                Dim xdate As Date = System.DateTime.Now.Date.AddDays(CInt(cmbDay.Text))
-                nextrun = xdate.Date
+                nextrun = System.DateTime.Now.Date.AddDays(CInt(cmbDay.Text))
             Else
-                Dim adate As Date = System.DateTime.Now.Date
-                nextrun = adate.Date
+                nextrun = System.DateTime.Now.Date
             End If
             inday = Me.cmbDay.Text
 
