@@ -54,7 +54,7 @@ Public Class frmConnectToURL
         Cmdtocheck.Connection = cn
         Cmdtocheck.CommandType = CommandType.Text
         Cmdtocheck.CommandText = "Select url From tbl_url where url=@url"
-        Cmdtocheck.Parameters.AddWithValue("@url", cmbURL.Text.ToString.ToLower)
+        Cmdtocheck.Parameters.AddWithValue("@url", cmbURL.Text.ToLower)
         Dim T_Adapters As New SQLiteDataAdapter
         T_Adapters.SelectCommand = Cmdtocheck
         Dim ST_Datasets As New DataSet
